@@ -220,7 +220,7 @@ namespace Schedule
 		/// </summary>
 		public string GetSystemStartTime()
 		{
-			DirectoryInfo dri=new DirectoryInfo(Environment.SystemDirectory);
+			DirectoryInfo dri=new DirectoryInfo(Environment.SystemDirectory!=""?Environment.SystemDirectory:Path.GetPathRoot(Application.StartupPath));
 			string ct=dri.CreationTime.ToShortDateString();
 			char[] ch="/".ToCharArray();
 			string[] sprs=ct.Split(ch);

@@ -61,9 +61,9 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		pr = prm;
 		FileDirectory = fd;
 
-		// A directory with no backslash is a fresh, unsaved sheet, so it starts out as edited and
+		// A directory with no path separator is a fresh, unsaved sheet, so it starts out as edited and
 		// the first save asks for a file.
-		if(fd.IndexOf("\\")==-1) Edit=true;
+		if(fd.IndexOf(System.IO.Path.DirectorySeparatorChar)==-1) Edit=true;
 
 		lblBar.BackColor=lbl_to.BackColor = pr.bColor;
 		tbMemo.Font = pr.pFont;
@@ -1097,6 +1097,20 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		lbTodayLine.Left = i * BoxPitch + BoxPitch / 2 ;
 		lbTodayLine.Visible = true;
 	}
+	/// <summary>
+	/// 日付ラベルのクリックで、その日の休日区分を 平日(0)→土曜(1)→日祝(2)→平日 と切り替え、
+	/// 下位の工程表すべてに反映する。時間工程表では何もしない。
+	/// </summary>
+	private void lday_MouseDown(object sender, System.Windows.Forms.MouseEventArgs e) {
+		if(pr.lblLines == 3) return;
+		int i = System.Convert.ToInt32( ((System.Windows.Forms.Label)sender).Name );
+		pr.Holiday[i] = (pr.Holiday[i] + 1) % 3;
+		if(pr.Holiday[i] == 0) lday[i].BackColor= System.Drawing.Color.Lavender;
+		if(pr.Holiday[i] == 1) lday[i].BackColor= System.Drawing.Color.LightPink;
+		if(pr.Holiday[i] == 2) lday[i].BackColor= System.Drawing.Color.HotPink;
+		CopyEveryHoliday(pr);
+		Edit = true;
+	}
 	private void lday_MouseLeave(object sender, System.EventArgs e) {
 		lbTodayLine.Visible = false;
 		tm_DrawLine.Start();
@@ -1326,7 +1340,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 				== DialogResult.Cancel) dr = saveFileDialog1.ShowDialog();
 			//ファイルを保存しない場合の処理
 			if(dr == DialogResult.Cancel) {
-				if(0 < FileDirectory.IndexOf("\\")) {
+				if(-1 < FileDirectory.IndexOf(System.IO.Path.DirectorySeparatorChar)) {
 					c_Bfs cb = new c_Bfs(FileDirectory);
 					Parameter cpr = (Parameter) cb.Read();
 					cpr.OnEdit = false;
@@ -1336,7 +1350,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 				return;
 			}
 			string fn = CheckFileName(saveFileDialog1.FileName);
-			if(fn != FileDirectory && 0 < FileDirectory.IndexOf("\\")) {
+			if(fn != FileDirectory && -1 < FileDirectory.IndexOf(System.IO.Path.DirectorySeparatorChar)) {
 				c_Bfs cb = new c_Bfs(FileDirectory);
 				Parameter cpr = (Parameter) cb.Read();
 				cpr.OnEdit = false;
@@ -1548,6 +1562,25 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		cp.Dispose();
 		DrawSubScheduleLine();
 		TodayCircle();
+	}
+	/// <summary>
+	/// 子工程を持つ工程のバーを子工程線（色 ChildColor、幅 ChildLineWidth）で囲む。
+	/// バーの外側に塗るので、バー自身と連結線の下には隠れない。幅 0 は描かない。
+	/// </summary>
+	private void DrawSubScheduleLine() {
+		if(!FormInit || UnitBox == null) return;
+		Graphics g = plTable.CreateGraphics();
+		int max = UnitBox.Length;
+		if(pr.arParameter.Length < max) max = pr.arParameter.Length;
+		for(int i=0 ; i < max ; i++) {
+			int w = UnitBox[i].ChildLineWidth;
+			if(pr.arParameter[i].arParameter == null || w <= 0) continue;
+			SolidBrush br = new SolidBrush(UnitBox[i].ChildColor);
+			g.FillRectangle(br, UnitBox[i].Left - w, UnitBox[i].Top - 1,
+				UnitBox[i].Width + w * 2, UnitBox[i].Height + 2);
+			br.Dispose();
+		}
+		g.Dispose();
 	}
 	private void SetSpanlbl() {
 		lbl_StartDay.Text = pr.StartDay.ToShortDateString();

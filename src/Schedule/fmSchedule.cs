@@ -53,7 +53,7 @@ namespace Schedule
 				try{sp=(SystemPrm8)bf1.Read();bf1.Dispose();string s1=sp.Name[5];}
 				catch(Exception e1)
 				{
-					if(e1.Message=="指定されたキャストは有効ではありません。")
+					if(e1 is InvalidCastException)
 					{
 						SystemPrm spTemp;
 						c_Bfs bf2 = new c_Bfs(Application.StartupPath+@"\SystemPr");
@@ -358,7 +358,7 @@ namespace Schedule
 		{
 			if(0<this.MdiChildren.Length)
 			{
-				string[] s = FileDirectory.Split('\\');
+				string[] s = FileDirectory.Split('\\','/');
 				MessageBox.Show(s[s.Length-1]+" の工程表を編集中です。","確認",MessageBoxButtons.OK);
 				return;
 			}
@@ -385,7 +385,7 @@ namespace Schedule
 		{		
 			if(0<this.MdiChildren.Length)
 			{
-				string[] s = FileDirectory.Split('\\');
+				string[] s = FileDirectory.Split('\\','/');
 				MessageBox.Show(s[s.Length-1]+" の工程表を編集中です。","確認",MessageBoxButtons.OK);
 				return;
 			}
@@ -401,7 +401,7 @@ namespace Schedule
 		private void ShowFileTable()
 		{
 			string title="";
-			string[] s = FileDirectory.Split('\\');title=s[s.Length-1];
+			string[] s = FileDirectory.Split('\\','/');title=s[s.Length-1];
 			s = title.Split('.');title=s[0];
 			c_Bfs bf1;            
 			try{bf1 = new c_Bfs(FileDirectory);pr=(Parameter)bf1.Read();

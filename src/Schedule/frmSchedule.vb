@@ -35,7 +35,11 @@ Public Class frmSchedule
     End Sub
 
     Private Sub btnOther_Click(sender As Object, e As EventArgs) Handles btnOther.Click
-
+        ' 같은 환자로 새 예약을 받도록 메인 화면을 비우고 목록을 닫는다
+        PreInputPatInfo()
+        PreInputScheduleBox()
+        PreInputButton()
+        Me.Close()
     End Sub
 #End Region
 
@@ -114,6 +118,8 @@ Public Class frmSchedule
         frmMain.chbPubic.Enabled = True
         frmMain.chbPros.Checked = False
         frmMain.chbPros.Enabled = True
+        frmMain.chbLiver.Checked = False
+        frmMain.chbLiver.Enabled = True
         frmMain.chbEtc.Checked = False
         frmMain.chbEtc.Enabled = True
         frmMain.txtEtc.Text = ""
@@ -139,6 +145,8 @@ Public Class frmSchedule
         frmMain.chbSOB.Enabled = True
         frmMain.chbTExam.Checked = False
         frmMain.chbTExam.Enabled = True
+        frmMain.chbEpl.Checked = False
+        frmMain.chbEpl.Enabled = True
 
         ' 1차검진 기본날짜 (시간은 원래 text가 기본값)
         frmMain.dtpFirst.Value = Today
@@ -158,6 +166,101 @@ Public Class frmSchedule
 #End Region
 
     Private Sub dgvMultiSchedule_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvMultiSchedule.CellDoubleClick
+        If dgvMultiSchedule.SelectedRows.Count = 0 Then
+            Exit Sub
+        End If
+        ' 선택한 예약(SchNum) 불러오기 : 환자 정보는 잠그고, 빈 화면에서 예약된 검사만 채운다
+        Dim dr As DataRow = CType(dgvMultiSchedule.SelectedRows(0).DataBoundItem, DataRowView).Row
+        PreInputPatInfo()
+        PreInputScheduleBox()
+        frmMain.lblHidden.Text = dr("SchNum")
+
+        ' 내시경 : 1 검진, 2 일반, 3 미예약
+        If dr("GastroYN") = 1 Or dr("GastroYN") = 2 Then
+            frmMain.rdbGastGum.Checked = (dr("GastroYN") = 1)
+            frmMain.rdbGastNGum.Checked = (dr("GastroYN") = 2)
+            frmMain.cmbGast1Su.Text = frmMain.cmbGast1Su.Items(dr("GastroSumyeon"))
+            frmMain.cmbGast1Ji.Text = frmMain.cmbGast1Ji.Items(dr("GastroJijeong"))
+            frmMain.dtpGast.Value = dr("GastroDate")
+            frmMain.cmbGast1Time.Text = ToTimeText(dr("GastroTime"))
+        End If
+        If dr("ColonoYN") = 1 Or dr("ColonoYN") = 2 Then
+            frmMain.rdbColoGum.Checked = (dr("ColonoYN") = 1)
+            frmMain.rdbColoNGum.Checked = (dr("ColonoYN") = 2)
+            frmMain.cmbColo1Su.Text = frmMain.cmbColo1Su.Items(dr("ColonoSumyeon"))
+            frmMain.cmbColo1Ji.Text = frmMain.cmbColo1Ji.Items(dr("ColonoJijeong"))
+            frmMain.dtpColo.Value = dr("ColonoDate")
+            frmMain.cmbColo1Time.Text = ToTimeText(dr("ColonoTime"))
+        End If
+
+        ' 초음파
+        frmMain.chbCarotid.Checked = dr("SonoCarotid")
+        frmMain.chbThyroid.Checked = dr("SonoThyroid")
+        frmMain.chbEcho.Checked = dr("SonoEcho")
+        frmMain.chbBreast.Checked = dr("SonoBreast")
+        frmMain.chbAbd.Checked = dr("SonoAbd")
+        frmMain.chbPubic.Checked = dr("SonoPubic")
+        frmMain.chbPros.Checked = dr("SonoPros")
+        frmMain.chbLiver.Checked = dr("SonoLiver")
+        frmMain.chbEtc.Checked = dr("SonoEtc")
+        If frmMain.chbEtc.Checked = True Then
+            frmMain.txtEtc.Text = dr("SonoEtcNam")
+        End If
+        Dim bSono As Boolean = dr("SonoCarotid") Or dr("SonoThyroid") Or dr("SonoEcho") Or dr("SonoBreast") Or dr("SonoAbd") Or dr("SonoPubic") Or dr("SonoPros") Or dr("SonoLiver") Or dr("SonoEtc")
+        If bSono Then
+            frmMain.dtpSono.Value = dr("SonoDate")
+            frmMain.cmbSonoTime.Text = ToTimeText(dr("SonoTime"))
+            frmMain.cmbSonoRoom.Text = frmMain.cmbSonoRoom.Items(dr("SonoRoom"))
+        End If
+
+        ' 1차검진
+        frmMain.chbCXR.Checked = dr("FirstCXR")
+        frmMain.chbMAMMO.Checked = dr("FirstMAMMO")
+        frmMain.chbPAP.Checked = dr("FirstPAP")
+        frmMain.chbSOB.Checked = dr("FirstSOB")
+        frmMain.chbTExam.Checked = dr("FirstTExam")
+        frmMain.chbEpl.Checked = dr("FirstEpl")
+        Dim bFirst As Boolean = dr("FirstCXR") Or dr("FirstMAMMO") Or dr("FirstPAP") Or dr("FirstSOB") Or dr("FirstTExam") Or dr("FirstEpl")
+        If bFirst Then
+            frmMain.dtpFirst.Value = dr("FirstDate")
+        End If
+
+        frmMain.ViewTable()
+        frmMain.CurrentTable()
+
+        ' 예약된 검사만 수정할 수 있게 활성화 (시간은 표에서 고름)
+        frmMain.dtpGast.Enabled = Not frmMain.rdbGastNo.Checked
+        frmMain.cmbGast1Su.Enabled = Not frmMain.rdbGastNo.Checked
+        frmMain.cmbGast1Ji.Enabled = Not frmMain.rdbGastNo.Checked
+        frmMain.dtpColo.Enabled = Not frmMain.rdbColoNo.Checked
+        frmMain.cmbColo1Su.Enabled = Not frmMain.rdbColoNo.Checked
+        frmMain.cmbColo1Ji.Enabled = Not frmMain.rdbColoNo.Checked
+        frmMain.txtEtc.Enabled = frmMain.chbEtc.Checked
+        frmMain.dtpSono.Enabled = bSono
+        frmMain.cmbSonoRoom.Enabled = bSono
+        frmMain.dtpFirst.Enabled = bFirst
+
+        ' 조회일자 : 예약된 검사 중 가장 이른 날짜
+        Dim dView As Date = Date.MaxValue
+        If frmMain.rdbGastNo.Checked = False Then dView = frmMain.dtpGast.Value
+        If frmMain.rdbColoNo.Checked = False And frmMain.dtpColo.Value < dView Then dView = frmMain.dtpColo.Value
+        If bSono And frmMain.dtpSono.Value < dView Then dView = frmMain.dtpSono.Value
+        If bFirst And frmMain.dtpFirst.Value < dView Then dView = frmMain.dtpFirst.Value
+        If dView <> Date.MaxValue Then frmMain.dtpView.Value = dView
+
+        ' 불러온 예약은 수정, 삭제만 가능
+        frmMain.btnClear.Enabled = True
+        frmMain.btnIns.Enabled = False
+        frmMain.btnDel.Enabled = True
+        frmMain.btnUpdate.Enabled = True
+        Me.Close()
     End Sub
+
+    ''' <summary>
+    ''' 저장된 시간 "HH:MM:0N"을 "HH시MM분-N"으로 바꾼다.
+    ''' </summary>
+    Private Function ToTimeText(ByVal t As Object) As String
+        Return Mid(t.ToString, 1, 2) & "시" & Mid(t.ToString, 4, 2) & "분-" & Mid(t.ToString, 8, 1)
+    End Function
 End Class
 End Namespace
