@@ -26,7 +26,7 @@ namespace SCHEDULE
             InitializeComponent();
             this.Icon = DBUtility.oper.ico;
             this.Model = model;
-           
+            this.FormSetp = formSetp;
             // A null or empty projectGuid leaves ProjectGuid unset. BindAdjuInfo then loads the
             // shift list with that unset value.
             if (!string.IsNullOrEmpty(projectGuid))

@@ -52,7 +52,7 @@ namespace SCHEDULE
                    if (time >= time1)
                    {
                        Management.proMess("上班时间不能大于等于下班时间！");
-                       this.gvWs.SelectCell(i, this.gvWs.Columns["BEGIN_TIME"]);
+                       this.gvWs.SelectCell(i, this.gvWs.Columns["BEING_TIME"]);
                        return;
                    }
                    if (i != 0)

@@ -997,6 +997,52 @@ namespace SCHEDULE
         }
 
         /// <summary>
+        /// 项目在 weekBegin（周一）那一周是否已有排班
+        /// </summary>
+        public static bool ExistWeek(Guid projectGuid, DateTime weekBegin)
+        {
+            object count = DbHelperSQL.GetSingle("SELECT COUNT(1) FROM T_WORKING_SHIFT WHERE USE_YN='Y' AND PROJECT_GUID=@PROJECT_GUID AND WEEK_BEGIN_TIME=@WEEK_BEGIN_TIME",
+                P("@PROJECT_GUID", projectGuid), P("@WEEK_BEGIN_TIME", weekBegin.Date));
+            return count != null && Convert.ToInt32(count) > 0;
+        }
+
+        /// <summary>
+        /// 新建项目一周的排班：周一到周日每天每个项目班次一条（WEEK_NUM 按周一开始的第一个完整周计），
+        /// onDuty 中的员工上班（Y），其余项目员工休息（N）；一个事务，返回影响的行数
+        /// </summary>
+        public static int AddWeek(Guid projectGuid, DateTime weekBegin, List<Guid> onDuty, Guid userGuid)
+        {
+            DateTime monday = weekBegin.Date;
+            int weekNum = new GregorianCalendar().GetWeekOfYear(monday, CalendarWeekRule.FirstFullWeek, DayOfWeek.Monday);
+            DataTable shifts = GetProjectShiftList(projectGuid.ToString()).Tables[0];
+            DataTable emps = GetProjectEmlList(projectGuid.ToString()).Tables[0];
+            List<KeyValuePair<string, SqlParameter[]>> cmds = new List<KeyValuePair<string, SqlParameter[]>>();
+            for (int day = 0; day < 7; day++)
+            {
+                foreach (DataRow shift in shifts.Rows)
+                {
+                    Guid ws = Guid.NewGuid();
+                    cmds.Add(new KeyValuePair<string, SqlParameter[]>("INSERT INTO T_WORKING_SHIFT(WS_GUID,PROJECT_GUID,SHIFT_GUID,BEING_TIME,END_TIME,WS_YEAR,WEEK_NUM,"
+                        + "WEEK_BEGIN_TIME,WEEK_END_TIME,CREATE_PERN_GUID,CREATE_TIME,USE_YN) VALUES(@WS_GUID,@PROJECT_GUID,@SHIFT_GUID,@BEING_TIME,@END_TIME,@WS_YEAR,"
+                        + "@WEEK_NUM,@WEEK_BEGIN_TIME,@WEEK_END_TIME,@CREATE_PERN_GUID,GETDATE(),'Y')", new SqlParameter[] {
+                        P("@WS_GUID", ws), P("@PROJECT_GUID", projectGuid), P("@SHIFT_GUID", shift["SHIFT_GUID"]),
+                        P("@BEING_TIME", monday.AddDays(day) + Convert.ToDateTime(shift["BEGIN_TIME"]).TimeOfDay),
+                        P("@END_TIME", monday.AddDays(day) + Convert.ToDateTime(shift["END_TIME"]).TimeOfDay),
+                        P("@WS_YEAR", monday.Year), P("@WEEK_NUM", weekNum), P("@WEEK_BEGIN_TIME", monday),
+                        P("@WEEK_END_TIME", monday.AddDays(6)), P("@CREATE_PERN_GUID", userGuid) }));
+                    foreach (DataRow emp in emps.Rows)
+                    {
+                        Guid empGuid = (Guid)emp["EMP_GUID"];
+                        cmds.Add(new KeyValuePair<string, SqlParameter[]>("INSERT INTO T_WS_EMP(WS_GUID,EMP_GUID,ON_DUTY_YN,CREATE_PERN_GUID,CREATE_TIME) "
+                            + "VALUES(@WS_GUID,@EMP_GUID,@ON_DUTY_YN,@CREATE_PERN_GUID,GETDATE())", new SqlParameter[] {
+                            P("@WS_GUID", ws), P("@EMP_GUID", empGuid), P("@ON_DUTY_YN", onDuty.Contains(empGuid) ? "Y" : "N"), P("@CREATE_PERN_GUID", userGuid) }));
+                    }
+                }
+            }
+            return cmds.Count == 0 ? 0 : DbHelperSQL.ExecuteSqlTran(cmds);
+        }
+
+        /// <summary>
         /// 以下五个方法返回在 ExecuteSqlTranList 一个事务里执行的语句；remark 已由调用方转义单引号
         /// </summary>
         public static string getUpdWsStr(Guid wsGuid, DateTime beginTime, DateTime endTime, string remark, Guid userGuid)

@@ -438,7 +438,7 @@ namespace DevExpress.XtraEditors
                 {
                     EditorButtonControl c = new EditorButtonControl(b, SpinButtons);
                     EditorButton button = b;
-                    c.Pressed = delegate(bool upper) { OnButtonPressed(button, upper); };
+                    c.Pressed = delegate(bool upper) { OnButtonPressed(button, upper); OnClick(EventArgs.Empty); };
                     buttons.Controls.Add(c);
                 }
             buttons.Width = buttons.Controls.Count * 18;

@@ -217,7 +217,7 @@ namespace DevExpress.XtraGrid.Views.Grid
     public class GridView : BaseView
     {
         IList rows = new object[0];
-        DataView own;
+        DataView own, source;
         string baseFilter = "";
         readonly Dictionary<GridColumn, string> autoFilter = new Dictionary<GridColumn, string>();
         int focused = GridControl.InvalidRowHandle;
@@ -326,20 +326,31 @@ namespace DevExpress.XtraGrid.Views.Grid
         internal GridTable Table { get { return GridControl != null && GridControl.MainView == this ? GridControl.Table : null; } }
         internal bool Editable { get { return OptionsBehavior.Editable && !OptionsBehavior.ReadOnly; } }
 
-        internal void LayoutChanged() { if (Table != null) Table.ScheduleRebuild(); }
+        internal void LayoutChanged() { if (Table != null) Table.ScheduleRebuild(true); }
 
         internal void DataSourceChanged(object ds)
         {
             if (own != null) own.ListChanged -= OwnListChanged;
+            if (source != null) source.ListChanged -= SourceListChanged;
             own = ListHelper.ToView(ds);
+            source = own != null ? ds as DataView : null;
             baseFilter = own != null ? own.RowFilter : "";
             autoFilter.Clear();
             if (own != null) own.ListChanged += OwnListChanged;
+            if (source != null) source.ListChanged += SourceListChanged;
             rows = own ?? ListHelper.ToList(ds);
             if (Columns.Count == 0 && rows.Count > 0)
                 foreach (PropertyDescriptor pd in own != null ? ((ITypedList)own).GetItemProperties(null) : TypeDescriptor.GetProperties(rows[0]))
                     Columns.Add(new GridColumn { FieldName = pd.Name, Caption = pd.Name, Visible = true });
             Reload(false);
+        }
+
+        /// <summary>A filter or sort set later on the bound DataView applies to the grid too.</summary>
+        void SourceListChanged(object sender, ListChangedEventArgs e)
+        {
+            if (e.ListChangedType != ListChangedType.Reset) return;
+            if (source.Sort != own.Sort) own.Sort = source.Sort;
+            if (source.RowFilter != baseFilter) { baseFilter = source.RowFilter; ApplyFilter(); }
         }
 
         void OwnListChanged(object sender, ListChangedEventArgs e)
@@ -354,6 +365,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         {
             object fk = keep ? focusedKey : null;
             List<object> sk = keep ? selectedKeys : new List<object>();
+            int[] before = selected.ToArray();
             selected.Clear();
             int prev = focused, next = RowCount > 0 ? 0 : GridControl.InvalidRowHandle;
             for (int i = 0; i < RowCount; i++)
@@ -365,9 +377,9 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (!keep && next >= 0) selected.Add(next);
             focused = next;
             Snapshot();
-            if (Table != null) Table.ScheduleRebuild();
-            if (FocusedRowChanged != null && (prev != next || !keep)) FocusedRowChanged(this, new FocusedRowChangedEventArgs(prev, next));
-            if (OptionsSelection.MultiSelect) RaiseSelectionChanged();
+            if (Table != null) Table.ScheduleRebuild(false);
+            if (FocusedRowChanged != null && (prev != next || !keep && next >= 0)) FocusedRowChanged(this, new FocusedRowChangedEventArgs(prev, next));
+            if (OptionsSelection.MultiSelect && (!before.SequenceEqual(selected) || !keep && selected.Count > 0)) RaiseSelectionChanged();
         }
 
         internal void SetFocus(int row, bool fromCode)
@@ -405,10 +417,17 @@ namespace DevExpress.XtraGrid.Views.Grid
         void Mirror() { if (Table != null) Table.MirrorState(); }
 
         /// <summary>Filters the view by the auto-filter row: each non-empty cell keeps rows whose text starts with it.</summary>
+        internal string AutoFilterText(GridColumn c) { string t; return autoFilter.TryGetValue(c, out t) ? t : ""; }
+
         internal void SetAutoFilter(GridColumn c, string text)
         {
-            if (own == null) return;
+            if (own == null || AutoFilterText(c) == text) return;
             autoFilter[c] = text;
+            ApplyFilter();
+        }
+
+        void ApplyFilter()
+        {
             List<string> parts = new List<string>();
             if (baseFilter != "") parts.Add("(" + baseFilter + ")");
             foreach (KeyValuePair<GridColumn, string> f in autoFilter)
@@ -472,7 +491,7 @@ namespace DevExpress.XtraGrid
                 value.GridControl = this;
                 GridView v = value as GridView;
                 if (v != null) v.DataSourceChanged(dataSource);
-                Table.ScheduleRebuild();
+                Table.ScheduleRebuild(true);
             }
         }
 
@@ -507,7 +526,7 @@ namespace DevExpress.XtraGrid
     {
         readonly GridControl owner;
         internal readonly Panel FilterBar = new Panel { Dock = DockStyle.Top, Height = 22, Visible = false };
-        bool dirty, queued, selectionMoved;
+        bool dirty, layoutDirty = true, queued, selectionMoved;
         int sync, user;
         BaseEdit editor;
 
@@ -527,12 +546,13 @@ namespace DevExpress.XtraGrid
 
         GridView View { get { return owner.View; } }
 
-        internal void ScheduleRebuild()
+        internal void ScheduleRebuild(bool layout)
         {
             dirty = true;
+            layoutDirty |= layout;
             if (queued || !owner.IsHandleCreated) return;
             queued = true;
-            owner.BeginInvoke((Action)delegate { queued = false; if (dirty) RebuildNow(); });
+            owner.BeginInvoke((Action)delegate { queued = false; if (dirty && !IsDisposed) RebuildNow(); });
         }
 
         void EnsureBuilt() { if (dirty) RebuildNow(); }
@@ -546,24 +566,29 @@ namespace DevExpress.XtraGrid
             try
             {
                 Rows.Clear();
-                Columns.Clear();
-                FilterBar.Controls.Clear();
+                if (v == null || layoutDirty) { Columns.Clear(); FilterBar.Controls.Clear(); }
                 if (v == null) return;
-                foreach (GridColumn c in v.VisibleColumns)
-                    Columns.Add(new DataGridViewTextBoxColumn { HeaderText = c.OptionsColumn.ShowCaption ? c.Caption : "", Width = Math.Max(Math.Max(c.MinWidth, c.Width), 20), SortMode = DataGridViewColumnSortMode.Programmatic, Tag = c });
-                ColumnHeadersVisible = v.OptionsView.ShowColumnHeaders;
-                AutoSizeColumnsMode = v.OptionsView.ColumnAutoWidth ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None;
-                MultiSelect = v.OptionsSelection.MultiSelect;
-                FilterBar.Visible = v.OptionsView.ShowAutoFilterRow;
+                if (layoutDirty) BuildColumns(v);
                 if (Columns.Count > 0 && v.RowCount > 0)
                 {
                     Rows.Add(v.RowCount);
                     for (int r = 0; r < v.RowCount; r++) FillRow(r);
                 }
-                if (FilterBar.Visible) BuildFilterBar();
             }
             finally { sync--; }
             MirrorState();
+        }
+
+        void BuildColumns(GridView v)
+        {
+            layoutDirty = false;
+            foreach (GridColumn c in v.VisibleColumns)
+                Columns.Add(new DataGridViewTextBoxColumn { HeaderText = c.OptionsColumn.ShowCaption ? c.Caption : "", Width = Math.Max(Math.Max(c.MinWidth, c.Width), 20), SortMode = DataGridViewColumnSortMode.Programmatic, Tag = c });
+            ColumnHeadersVisible = v.OptionsView.ShowColumnHeaders;
+            AutoSizeColumnsMode = v.OptionsView.ColumnAutoWidth ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None;
+            MultiSelect = v.OptionsSelection.MultiSelect;
+            FilterBar.Visible = v.OptionsView.ShowAutoFilterRow;
+            if (FilterBar.Visible) BuildFilterBar();
         }
 
         void FillRow(int r)
@@ -726,7 +751,7 @@ namespace DevExpress.XtraGrid
             foreach (DataGridViewColumn dc in Columns)
             {
                 GridColumn col = (GridColumn)dc.Tag;
-                TextBox t = new TextBox { Tag = dc };
+                TextBox t = new TextBox { Tag = dc, Text = View.AutoFilterText(col) };
                 t.TextChanged += delegate { View.SetAutoFilter(col, t.Text); };
                 FilterBar.Controls.Add(t);
             }

@@ -413,7 +413,8 @@ namespace TdsServer
                         Write(new byte[] { 0x09, 0x04, 0xD0, 0x00, 0x34 });
                         break;
                 }
-                Write(BVarChar(c.Name));
+                // an unaliased expression column has no name, as on SQL Server
+                Write(BVarChar(c.Name.Length > 128 || c.Name.IndexOfAny(new[] { '(', ' ' }) >= 0 ? "" : c.Name));
             }
             foreach (var row in rows)
             {

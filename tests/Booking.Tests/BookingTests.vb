@@ -165,7 +165,11 @@ Public Class BookingTests
         frmMain.txtHphNum.Text = "6666"
         PressEnter(frmMain.txtHphNum)
         DoubleClickRow(frmCheckPhn.dgvCheck, 0)
+        ' 앞서 불러온 예약이 남아 있는 화면
+        frmMain.lblHidden.Text = "2"
         frmMain.chbLiver.Checked = True
+        frmMain.btnIns.Enabled = False
+        frmMain.btnDel.Enabled = True
         frmSchedule.btnOther.PerformClick()
         Application.DoEvents()
 

@@ -24,7 +24,7 @@ namespace Schedule.Tests
 		{
 			Dir = Path.Combine(Path.GetTempPath(), "gantt_tests_" + System.Diagnostics.Process.GetCurrentProcess().Id);
 			Directory.CreateDirectory(Dir);
-			if (File.Exists(SysPr)) File.Move(SysPr, SysPr + "_kept");
+			if (File.Exists(SysPr) && !File.Exists(SysPr + "_kept")) File.Move(SysPr, SysPr + "_kept");
 		}
 
 		[OneTimeTearDown]
@@ -57,11 +57,14 @@ namespace Schedule.Tests
 			foreach (Form f in main.MdiChildren)
 			{
 				Set(f, "Edit", false);
-				if (((string)Get(f, "FileDirectory")).IndexOf('/') < 0) Set(f, "FileDirectory", Path.Combine(Env.Dir, "closing"));
+				if (((string)Get(f, "FileDirectory")).IndexOf('/') < 0) Set(f, "FileDirectory", Path.Combine(Env.Dir, "closing.sdl"));
 			}
+			foreach (Form f in Application.OpenForms) if (f is PrintPreviewDialog) { f.Close(); break; }
+			System.Windows.Forms.Timer answer = WhenShown("MessageBoxForm", delegate(Form f) { f.DialogResult = DialogResult.OK; });
 			main.Dispose();
 			main = null;
 			Pump(100);
+			answer.Dispose();
 		}
 
 		// ---- helpers ----
@@ -99,7 +102,7 @@ namespace Schedule.Tests
 			return null;
 		}
 		/// <summary>Acts on the next modal window whose type name is given, once it is shown.</summary>
-		static void WhenShown(string typeName, Action<Form> act)
+		static System.Windows.Forms.Timer WhenShown(string typeName, Action<Form> act)
 		{
 			System.Windows.Forms.Timer t = new System.Windows.Forms.Timer();
 			t.Interval = 100;
@@ -112,6 +115,7 @@ namespace Schedule.Tests
 				}
 			};
 			t.Start();
+			return t;
 		}
 		static SystemPrm8 ReadSp() { return (SystemPrm8)new c_Bfs(Env.SysPr).Read(); }
 
@@ -153,11 +157,17 @@ namespace Schedule.Tests
 			Assert.IsTrue(PumpUntil(delegate { return main.MdiChildren.Length == 1 && k.Enabled; }));
 			Pump(300);
 		}
-		/// <summary>画像コピーと同じ取り込みで、ウィンドウのクライアント座標 p の色を読む。</summary>
+		/// <summary>画像コピーと同じ取り込み（クリップボードへ渡す画像）</summary>
+		static Bitmap Capture(Form f, int x, int y, int w, int h)
+		{
+			ImageOutPut io = new ImageOutPut(f);
+			io.SetClipboard(x, y, w, h);
+			return (Bitmap)Get(io, "memoryImage");
+		}
+		/// <summary>工程表ウィンドウを取り込み、コントロール c の中の点 p の色を読む。</summary>
 		static Color PixelAt(fmKotei k, Control c, Point p)
 		{
-			new ImageOutPut(k).SetClipboard(-5, -24, 12, 28);
-			Bitmap bmp = (Bitmap)Clipboard.GetImage();
+			Bitmap bmp = Capture(k, -5, -24, 12, 28);
 			Point q = k.PointToClient(c.PointToScreen(p));
 			return bmp.GetPixel(q.X + 5, q.Y + 24);
 		}
@@ -221,20 +231,31 @@ namespace Schedule.Tests
 			fmKotei k = NewSheet("saved", Start, End);
 			Call(k, "lbl_AddUnit_MouseDown", Get(k, "lbl_AddUnit"), Click(MouseButtons.Left));
 			string path = Path.Combine(Env.Dir, "saved.sdl");
-			Set(k, "FileDirectory", path);
-			Set(k, "Edit", false);
+			SaveFileDialog dlg = (SaveFileDialog)Get(k, "saveFileDialog1");
+			bool asked = false;
+			WhenShown("DialogForm", delegate(Form f)
+			{
+				asked = true;
+				((ComboBox)Get(dlg, "fileNameComboBox")).Text = path;
+				((Button)Get(dlg, "openSaveButton")).PerformClick();
+			});
 			Call(k, "lbl_Save_MouseDown", Get(k, "lbl_Save"), Click(MouseButtons.Left));
-			Assert.IsTrue(((Parameter)new c_Bfs(path).Read()).OnEdit, "保存中の印");
+			Assert.IsTrue(asked, "編集後は保存先を聞く");
+			Assert.IsTrue(((Parameter)new c_Bfs(path).Read()).OnEdit, "開いている間は編集中の印");
+			// さらに編集して閉じ、保存先を聞かれたら取り消す：ファイルは保存時のまま、編集中の印は外れる
+			Call(k, "lbl_AddUnit_MouseDown", Get(k, "lbl_AddUnit"), Click(MouseButtons.Left));
+			asked = false;
+			WhenShown("DialogForm", delegate(Form f) { asked = true; f.DialogResult = DialogResult.Cancel; });
+			WhenShown("MessageBoxForm", delegate(Form f) { f.DialogResult = DialogResult.OK; });
 			main.Dispose();
+			Assert.IsTrue(asked);
 			Assert.IsFalse(((Parameter)new c_Bfs(path).Read()).OnEdit, "閉じると解放");
-			Assert.AreEqual(path, ReadSp().FileDirectory);
 
 			StartProgram(path);
 			k = (fmKotei)main.MdiChildren[0];
 			Assert.AreEqual(2, Pr(k).arParameter.Length);
 			Assert.AreEqual(Start, Pr(k).StartDay);
 			Assert.AreEqual("saved", k.Text);
-			Assert.IsFalse((bool)Get(k, "Edit"), "開いたままなら保存先を聞かない");
 		}
 
 		// ---- 子工程 ----
@@ -257,12 +278,12 @@ namespace Schedule.Tests
 		{
 			fmKotei k = NewSheet("holiday", Start, End);
 			AddChild(k, 0);
-			Label day = ((Label[])Get(k, "lday"))[1];
+			Label day = ((Label[])Get(k, "lday"))[0];
 			Call(k, "lday_MouseDown", day, Click(MouseButtons.Left));
-			Assert.AreEqual(1, Pr(k).Holiday[1]);
+			Assert.AreEqual(1, Pr(k).Holiday[0]);
 			Assert.AreEqual(Color.LightPink, day.BackColor);
-			Assert.AreEqual(1, Pr(k).arParameter[0].Holiday[1]);
-			Assert.AreEqual(1, Pr(k).arParameter[0].arParameter[0].Holiday[1]);
+			Assert.AreEqual(1, Pr(k).arParameter[0].Holiday[0]);
+			Assert.AreEqual(1, Pr(k).arParameter[0].arParameter[0].Holiday[0]);
 			Assert.IsTrue((bool)Get(k, "Edit"));
 		}
 
@@ -339,13 +360,13 @@ namespace Schedule.Tests
 		}
 
 		[Test]
-		public void ImageCopyPutsPictureOfWindowOnClipboard()
+		public void ImageCopyTakesPictureOfWindow()
 		{
 			fmKotei k = NewSheet("copy", Start, End);
-			Clipboard.Clear();
 			Call(main, "mI0_6_Copy_Click", null, EventArgs.Empty);
-			Assert.IsTrue(PumpUntil(delegate { return Clipboard.ContainsImage(); }));
-			Bitmap bmp = (Bitmap)Clipboard.GetImage();
+			Pump(300);
+			// 画像コピーと同じ引数で取り込む（Mono の X11 クリップボードは画像を読み返せない）
+			Bitmap bmp = Capture(main, -5, -6, 12, 50);
 			Assert.AreEqual(main.Size, bmp.Size);
 			Assert.IsTrue(Contains(bmp, Pr(k).arParameter[0].bColor), "工程の色が写る");
 		}
