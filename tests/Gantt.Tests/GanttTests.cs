@@ -356,7 +356,18 @@ namespace Schedule.Tests
 			PreviewPageInfo[] pages = pc.GetPreviewPageInfo();
 			Assert.AreEqual(1, pages.Length);
 			Assert.IsTrue(Contains((Bitmap)pages[0].Image, Pr(k).arParameter[0].bColor), "工程の色が印刷される");
-			Open<PrintPreviewDialog>().Close();
+			// 代わりのプリンター（cups-pdf）へ印刷すると PDF ができる
+			string pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF");
+			DateTime before = DateTime.Now.AddSeconds(-1);
+			doc.PrintController = new StandardPrintController();
+			doc.Print();
+			Func<string> made = delegate
+			{
+				if (Directory.Exists(pdfs)) foreach (string f in Directory.GetFiles(pdfs, "*.pdf")) if (File.GetLastWriteTime(f) > before) return f;
+				return null;
+			};
+			Assert.IsTrue(PumpUntil(delegate { return made() != null; }), "PDF が書かれる");
+			File.Delete(made());
 		}
 
 		[Test]
