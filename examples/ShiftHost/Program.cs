@@ -56,9 +56,13 @@ namespace ShiftHost
         static void AddPage(TabControl tabs, string title, Control page)
         {
             TabPage tab = new TabPage(title);
+            Panel holder = new Panel { Dock = DockStyle.Fill };
             page.Dock = DockStyle.Fill;
-            tab.Controls.Add(page);
+            holder.Controls.Add(page);
+            tab.Controls.Add(holder);
             tabs.TabPages.Add(tab);
+            // 页面的“关闭”释放它的容器，随后关掉这个选项卡
+            holder.Disposed += delegate { tabs.BeginInvoke((Action)delegate { tabs.TabPages.Remove(tab); tab.Dispose(); }); };
         }
     }
 }

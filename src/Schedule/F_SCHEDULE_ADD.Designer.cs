@@ -45,11 +45,9 @@ namespace SCHEDULE
             this.panelControl1.SuspendLayout();
             ((System.ComponentModel.ISupportInitialize)(this.gridLookUpEdit1View)).BeginInit();
             ((System.ComponentModel.ISupportInitialize)(this.grc_EMP)).BeginInit();
-            this.grc_EMP.SuspendLayout();
             ((System.ComponentModel.ISupportInitialize)(this.gcEmp)).BeginInit();
             ((System.ComponentModel.ISupportInitialize)(this.gvEmp)).BeginInit();
             ((System.ComponentModel.ISupportInitialize)(this.grc_SHIFT)).BeginInit();
-            this.grc_SHIFT.SuspendLayout();
             ((System.ComponentModel.ISupportInitialize)(this.gcShift)).BeginInit();
             ((System.ComponentModel.ISupportInitialize)(this.gvShift)).BeginInit();
             this.SuspendLayout();
@@ -312,11 +310,9 @@ namespace SCHEDULE
             this.panelControl1.ResumeLayout(false);
             ((System.ComponentModel.ISupportInitialize)(this.gridLookUpEdit1View)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.grc_EMP)).EndInit();
-            this.grc_EMP.ResumeLayout(false);
             ((System.ComponentModel.ISupportInitialize)(this.gcEmp)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.gvEmp)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.grc_SHIFT)).EndInit();
-            this.grc_SHIFT.ResumeLayout(false);
             ((System.ComponentModel.ISupportInitialize)(this.gcShift)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.gvShift)).EndInit();
             this.ResumeLayout(false);

@@ -874,7 +874,7 @@ namespace SCHEDULE
         }
 
         /// <summary>
-        /// 周排班明细：date, Rest(休息员工), strwk, SHIFT_NAME, BEING_TIME, END_TIME, PNAME(上班员工), REAMRK, WS_GUID
+        /// 周排班明细：date, Rest(休息员工), strwk, SHIFT_NAME, BEING_TIME, END_TIME, PNAME(上班员工), REAMRK, WS_GUID；上下班时间为 HH:mm 文字
         /// </summary>
         public static DataSet WSGetJoinList(string strWhere)
         {
@@ -885,8 +885,8 @@ namespace SCHEDULE
             dt.Columns.Add("Rest", typeof(string));
             dt.Columns.Add("strwk", typeof(string));
             dt.Columns.Add("SHIFT_NAME", typeof(string));
-            dt.Columns.Add("BEING_TIME", typeof(DateTime));
-            dt.Columns.Add("END_TIME", typeof(DateTime));
+            dt.Columns.Add("BEING_TIME", typeof(string));
+            dt.Columns.Add("END_TIME", typeof(string));
             dt.Columns.Add("PNAME", typeof(string));
             dt.Columns.Add("REAMRK", typeof(string));
             dt.Columns.Add("WS_GUID", typeof(string));
@@ -896,7 +896,7 @@ namespace SCHEDULE
                 DateTime begin = Convert.ToDateTime(row["BEING_TIME"]);
                 string wsGuid = row["WS_GUID"].ToString();
                 dt.Rows.Add(begin.ToString("yyyy-MM-dd"), Names(emps, wsGuid, "N", r => r["EMP_NAME"].ToString(), ","),
-                    WeekNames[(int)begin.DayOfWeek], row["SHIFT_NAME"], begin, row["END_TIME"],
+                    WeekNames[(int)begin.DayOfWeek], row["SHIFT_NAME"], begin.ToString("HH:mm"), Convert.ToDateTime(row["END_TIME"]).ToString("HH:mm"),
                     Names(emps, wsGuid, "Y", r => r["EMP_NAME"].ToString(), ","), row["REMARK"], wsGuid, row["PROJECT_NAME"]);
             }
             DataSet ds = new DataSet();

@@ -673,6 +673,7 @@ namespace DevExpress.XtraGrid
                 View.SetFocusedColumnFromGrid((GridColumn)Columns[h.ColumnIndex].Tag);
                 View.FocusedRowHandle = h.RowIndex;
             }
+            else if (h.Type == DataGridViewHitTestType.RowHeader && h.RowIndex >= 0 && View != null) View.FocusedRowHandle = h.RowIndex;
             User(() => { base.OnMouseDown(e); return 0; });
             owner.RaiseMouse(Translate(e), 0);
         }

@@ -277,7 +277,7 @@ namespace Shift.Tests
             Assert.AreEqual("李娜", detail["Rest"]);
             Assert.AreEqual("星期二", detail["strwk"]);
             Assert.AreEqual("改为九点", detail["REAMRK"]);
-            Assert.AreEqual(new DateTime(2031, 5, 6, 17, 30, 0), detail["END_TIME"]);
+            Assert.AreEqual("17:30", detail["END_TIME"]);
             DataRow edit = SCHEDULE_LOGIC.WSGetJoinList2(" and w.WS_GUID in(" + inList + ")").Tables[0].Rows[0];
             Assert.AreEqual("'" + WangFang + "'", edit["vshopnames"]);
             DataRow chats = SCHEDULE_LOGIC.WSEmpChatGetJoinList("  WS_GUID in(" + inList + ")").Tables[0].Rows[0];

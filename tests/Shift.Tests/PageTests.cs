@@ -259,8 +259,9 @@ namespace Shift.Tests
                 DataRow saved = SCHEDULE_LOGIC.WSGetJoinList(" and w.WS_GUID in('" + ws + "')").Tables[0].Rows[0];
                 Assert.AreEqual("王芳", saved["PNAME"]);
                 Assert.AreEqual("李娜", saved["Rest"]);
-                Assert.AreEqual(NextMonday().AddHours(10), saved["BEING_TIME"]);
+                Assert.AreEqual("10:00", saved["BEING_TIME"]);
                 Assert.AreEqual("王芳挂小王", SCHEDULE_LOGIC.WSEmpChatGetJoinList("  WS_GUID in('" + ws + "')").Tables[0].Rows[0]["spname"]);
+                Focus(weeks, Row(weeks, "PROJECT_GUID", project));
                 Assert.AreEqual("王芳", detail.GetRowCellValue(Row(detail, "WS_GUID", ws), "PNAME"));
             }
         }
@@ -327,10 +328,10 @@ namespace Shift.Tests
             };
             audit(LiNa, "李娜", "E004", f =>
             {
+                Ui.OnDialog<OA_HR.F_SELSINEMP>(p => PickEmployee(p, LiuYang));
                 Ui.Invoke(f, "be_NEXT_APPR_Click", null, null);
                 Ui.Invoke(f, "btn_ok1_Click");
             });
-            Ui.OnDialog<OA_HR.F_SELSINEMP>(f => PickEmployee(f, LiuYang));
             T_ADJU_WS model = SCHEDULE_LOGIC.GetAdjuWsModel(adju);
             Assert.AreEqual("P", model.ADJU_WS_STUS);
             Assert.AreEqual(LiuYang, model.APPR_PERN_GUID);

@@ -15,7 +15,7 @@ namespace Shift.Tests
     {
         public static readonly List<string> Messages = new List<string>();
         private static readonly Queue<KeyValuePair<Type, Action<Form>>> pending = new Queue<KeyValuePair<Type, Action<Form>>>();
-        private static readonly HashSet<Form> seen = new HashSet<Form>();
+        private static readonly Dictionary<Form, DateTime> seen = new Dictionary<Form, DateTime>();
         private static Timer timer;
 
         public static Form Host(Control page)
@@ -48,26 +48,35 @@ namespace Shift.Tests
         {
             foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
             {
-                if (!f.Visible || !f.Modal || seen.Contains(f))
+                if (!f.Visible || !f.Modal)
                 {
                     continue;
                 }
+                if (seen.ContainsKey(f))
+                {
+                    // 填写后十秒仍开着的对话框（如校验失败）关掉，测试随之失败而不是挂住
+                    if (DateTime.Now - seen[f] > TimeSpan.FromSeconds(10))
+                    {
+                        seen[f] = DateTime.MaxValue;
+                        Messages.Add("未预料的对话框：" + f.Text + " 没有关闭");
+                        f.Close();
+                    }
+                    continue;
+                }
+                seen[f] = DateTime.Now;
                 if (f.GetType().Name == "MessageBoxForm")
                 {
-                    seen.Add(f);
                     Messages.Add((string)Field(f, "msgbox_text"));
                     bool yesNo = (MessageBoxButtons)Field(f, "msgbox_buttons") == MessageBoxButtons.YesNo;
                     f.BeginInvoke((Action)delegate { f.DialogResult = yesNo ? DialogResult.Yes : DialogResult.OK; });
                 }
                 else if (pending.Count > 0 && pending.Peek().Key.IsInstanceOfType(f))
                 {
-                    seen.Add(f);
                     Action<Form> fill = pending.Dequeue().Value;
                     f.BeginInvoke((Action)delegate { fill(f); });
                 }
                 else
                 {
-                    seen.Add(f);
                     Messages.Add("未预料的对话框：" + f.Text);
                     f.BeginInvoke((Action)delegate { f.Close(); });
                 }
