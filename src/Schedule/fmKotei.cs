@@ -878,7 +878,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			}
 		}
 		//右ボタン：
-		else if(e.Button == MouseButtons.Right) {
+		else if((e.Button & MouseButtons.Right) != 0) {
 			if(pr.arParameter[f].Line) smI6.Checked = true;
 			else smI6.Checked = false;
 			cf = f;
@@ -1374,15 +1374,8 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			MessageBox.Show("データ保存に失敗しました。","エラー",MessageBoxButtons.OK);
 		}
 	}
-	/// <summary>
-	/// Everything from the first dot is replaced with .sdl, so a dot in a folder name cuts off the
-	/// path.
-	/// </summary>
 	private string CheckFileName(string s) {
-		if(s.IndexOf(".") == -1) return s + ".sdl";
-		char[] c = ".".ToCharArray();
-		string[] st = s.Split(c,2);
-		return st[0] + ".sdl";
+		return System.IO.Path.ChangeExtension(s, ".sdl");
 	}
 	private void CreateBoxes() {
 		RemoveBoxes();

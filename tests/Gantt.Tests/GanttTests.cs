@@ -142,6 +142,20 @@ namespace Schedule.Tests
 			Pump(300);
 			return k;
 		}
+		/// <summary>保存ラベルを押し、保存ダイアログが出たら名前 name で保存する。ダイアログが出たかを返す。</summary>
+		static bool SaveAs(fmKotei k, string name)
+		{
+			SaveFileDialog dlg = (SaveFileDialog)Get(k, "saveFileDialog1");
+			bool asked = false;
+			WhenShown("DialogForm", delegate(Form f)
+			{
+				asked = true;
+				((ComboBox)Get(dlg, "fileNameComboBox")).Text = name;
+				((Button)Get(dlg, "openSaveButton")).PerformClick();
+			});
+			Call(k, "lbl_Save_MouseDown", Get(k, "lbl_Save"), Click(MouseButtons.Left));
+			return asked;
+		}
 		static Parameter Pr(fmKotei k) { return (Parameter)Get(k, "pr"); }
 		static TextBoxU Bar(fmKotei k, int i) { return ((TextBoxU[])Get(k, "UnitBox"))[i]; }
 		/// <summary>工程のダブルクリックで子工程表を作り（確認は OK）、開いた子工程表を閉じる。</summary>
@@ -231,20 +245,11 @@ namespace Schedule.Tests
 			fmKotei k = NewSheet("saved", Start, End);
 			Call(k, "lbl_AddUnit_MouseDown", Get(k, "lbl_AddUnit"), Click(MouseButtons.Left));
 			string path = Path.Combine(Env.Dir, "saved.sdl");
-			SaveFileDialog dlg = (SaveFileDialog)Get(k, "saveFileDialog1");
-			bool asked = false;
-			WhenShown("DialogForm", delegate(Form f)
-			{
-				asked = true;
-				((ComboBox)Get(dlg, "fileNameComboBox")).Text = path;
-				((Button)Get(dlg, "openSaveButton")).PerformClick();
-			});
-			Call(k, "lbl_Save_MouseDown", Get(k, "lbl_Save"), Click(MouseButtons.Left));
-			Assert.IsTrue(asked, "編集後は保存先を聞く");
+			Assert.IsTrue(SaveAs(k, path), "編集後は保存先を聞く");
 			Assert.IsTrue(((Parameter)new c_Bfs(path).Read()).OnEdit, "開いている間は編集中の印");
 			// さらに編集して閉じ、保存先を聞かれたら取り消す：ファイルは保存時のまま、編集中の印は外れる
 			Call(k, "lbl_AddUnit_MouseDown", Get(k, "lbl_AddUnit"), Click(MouseButtons.Left));
-			asked = false;
+			bool asked = false;
 			WhenShown("DialogForm", delegate(Form f) { asked = true; f.DialogResult = DialogResult.Cancel; });
 			WhenShown("MessageBoxForm", delegate(Form f) { f.DialogResult = DialogResult.OK; });
 			main.Dispose();
@@ -256,6 +261,33 @@ namespace Schedule.Tests
 			Assert.AreEqual(2, Pr(k).arParameter.Length);
 			Assert.AreEqual(Start, Pr(k).StartDay);
 			Assert.AreEqual("saved", k.Text);
+		}
+
+		[Test]
+		public void SaveIntoFolderWithDotKeepsFolder()
+		{
+			fmKotei k = NewSheet("dotted", Start, End);
+			string dir = Path.Combine(Path.Combine(Env.Dir, "x.abc"), "data");
+			Directory.CreateDirectory(dir);
+			SaveAs(k, Path.Combine(dir, "k1"));
+			Assert.IsTrue(File.Exists(Path.Combine(dir, "k1.sdl")));
+			Assert.AreEqual(Path.Combine(dir, "k1.sdl"), Get(k, "FileDirectory"));
+		}
+
+		// ---- 工程の右クリックメニュー ----
+		[Test]
+		public void RightClickAfterToolbarClickActsOnThatBar()
+		{
+			fmKotei k = NewSheet("rclick", Start, End);
+			Call(k, "lbl_AddUnit_MouseDown", Get(k, "lbl_AddUnit"), Click(MouseButtons.Left));
+			// Mono ではラベルを押した後も左ボタンが押されたままとみなされ、右クリックは Left|Right で届く
+			Call(Bar(k, 1), "OnMouseDown", Click(MouseButtons.Left | MouseButtons.Right));
+			Call(Get(k, "contextMenu1"), "OnPopup", EventArgs.Empty);
+			((MenuItem)Get(k, "smI3")).PerformClick();
+			Parameter pr = Pr(k);
+			Assert.AreEqual(3, pr.arParameter.Length);
+			Assert.AreEqual(1, pr.arParameter[2].Order, "右クリックした2本目の上に挿入");
+			Assert.AreEqual(2, pr.arParameter[1].Order);
 		}
 
 		// ---- 子工程 ----
