@@ -166,7 +166,7 @@ Public Class frmSchedule
 #End Region
 
     Private Sub dgvMultiSchedule_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvMultiSchedule.CellDoubleClick
-        If dgvMultiSchedule.SelectedRows.Count = 0 Then
+        If dgvMultiSchedule.SelectedRows.Count = 0 OrElse dgvMultiSchedule.SelectedRows(0).IsNewRow Then
             Exit Sub
         End If
         ' 선택한 예약(SchNum) 불러오기 : 환자 정보는 잠그고, 빈 화면에서 예약된 검사만 채운다

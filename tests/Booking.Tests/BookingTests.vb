@@ -147,7 +147,13 @@ Public Class BookingTests
         Assert.IsTrue(IsOpen(Of frmSchedule)())
         Assert.AreEqual(3, RowCount(frmSchedule.dgvMultiSchedule))
         Assert.AreEqual("", frmMain.lblHidden.Text)
-        DoubleClickRow(frmSchedule.dgvMultiSchedule, 1)
+        ' 새 행(*)을 누르고 더블클릭해도 아무것도 하지 않는다
+        Dim g As DataGridView = frmSchedule.dgvMultiSchedule
+        g.CurrentCell = g.Rows(g.NewRowIndex).Cells(0)
+        DoubleClickRow(g, g.NewRowIndex)
+        Assert.IsTrue(IsOpen(Of frmSchedule)())
+        Assert.AreEqual("", frmMain.lblHidden.Text)
+        DoubleClickRow(g, 1)
 
         Assert.IsFalse(IsOpen(Of frmSchedule)())
         Assert.AreEqual("4", frmMain.lblHidden.Text)
