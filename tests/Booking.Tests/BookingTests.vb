@@ -147,13 +147,16 @@ Public Class BookingTests
         Assert.IsTrue(IsOpen(Of frmSchedule)())
         Assert.AreEqual(3, RowCount(frmSchedule.dgvMultiSchedule))
         Assert.AreEqual("", frmMain.lblHidden.Text)
-        ' 새 행(*)을 누르고 더블클릭해도 아무것도 하지 않는다
+        ' 새 행(*)의 더블클릭(Mono 는 두 번째 누름에서 그 칸을 편집한다)은 아무것도 하지 않는다
         Dim g As DataGridView = frmSchedule.dgvMultiSchedule
         g.CurrentCell = g.Rows(g.NewRowIndex).Cells(0)
+        g.BeginEdit(False)
         DoubleClickRow(g, g.NewRowIndex)
         Assert.IsTrue(IsOpen(Of frmSchedule)())
         Assert.AreEqual("", frmMain.lblHidden.Text)
-        DoubleClickRow(g, 1)
+        ' 이어서 예약을 누르고 더블클릭하면 그 예약을 불러온다
+        g.CurrentCell = g.Rows(1).Cells(0)
+        Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 1))
 
         Assert.IsFalse(IsOpen(Of frmSchedule)())
         Assert.AreEqual("4", frmMain.lblHidden.Text)
