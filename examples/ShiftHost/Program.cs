@@ -37,7 +37,7 @@ namespace ShiftHost
             mine.setManageEmp(cfg["EmpGuid"], cfg["EmpName"], cfg["EmpCode"], cfg["CityCode"]);
             mine.setPara(new Hashtable { { "TabIndex", "0" } });
 
-            Form main = new Form { Text = "排班管理 - " + cfg["UserName"], Width = 1280, Height = 860, StartPosition = FormStartPosition.CenterScreen };
+            Form main = new DevExpress.XtraEditors.XtraForm { Text = "排班管理 - " + cfg["UserName"], Width = 1280, Height = 860, StartPosition = FormStartPosition.CenterScreen };
             TabControl tabs = new TabControl { Dock = DockStyle.Fill };
             AddPage(tabs, "班次", shift);
             AddPage(tabs, "项目设置", config);

@@ -209,7 +209,8 @@ namespace DevExpress.XtraEditors.Repository
 
 namespace DevExpress.XtraEditors
 {
-    public class XtraForm : Form { }
+    /// <summary>A form in the suite's default font, Tahoma 8.25.</summary>
+    public class XtraForm : Form { public XtraForm() { Font = new Font("Tahoma", 8.25F); } }
     public class XtraUserControl : UserControl { }
     public class SimpleButton : Button { }
 
@@ -341,6 +342,12 @@ namespace DevExpress.XtraEditors
         }
     }
 
+    /// <summary>The editors' popup. Mono's Close() leaves the hidden popup holding the keyboard, so keys typed next are lost; closing it as Escape does lets the keyboard go.</summary>
+    class EditorPopup : ToolStripDropDown
+    {
+        internal void Dismiss() { if (!ProcessDialogKey(Keys.Escape)) Close(); }
+    }
+
     /// <summary>Base of the editors: a text box showing EditValue, with the buttons of its Properties.</summary>
     public class BaseEdit : Control
     {
@@ -349,7 +356,7 @@ namespace DevExpress.XtraEditors
         readonly Panel buttons = new Panel { Dock = DockStyle.Right, Width = 0 };
         object editValue;
         bool updating;
-        ToolStripDropDown dropDown;
+        EditorPopup dropDown;
 
         internal BaseEdit(RepositoryItem item, bool multiline)
         {
@@ -447,6 +454,9 @@ namespace DevExpress.XtraEditors
 
         protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); box.Focus(); }
 
+        /// <summary>Mono's TextBox takes back the height it was made with when its window is created; fill the editor again.</summary>
+        protected override void OnCreateControl() { base.OnCreateControl(); PerformLayout(); }
+
         protected override void Dispose(bool disposing)
         {
             if (disposing) props.Changed -= PropsChanged;
@@ -455,7 +465,7 @@ namespace DevExpress.XtraEditors
 
         internal void ShowDropDown(Control content)
         {
-            if (dropDown == null) dropDown = new ToolStripDropDown { Padding = Padding.Empty };
+            if (dropDown == null) dropDown = new EditorPopup { Padding = Padding.Empty };
             dropDown.Items.Clear();
             content.Font = Font;
             dropDown.Items.Add(new ToolStripControlHost(content) { AutoSize = false, Size = content.Size, Margin = Padding.Empty, Padding = Padding.Empty });
@@ -466,7 +476,7 @@ namespace DevExpress.XtraEditors
         internal void CloseDropDown()
         {
             if (dropDown == null || !dropDown.Visible) return;
-            dropDown.Close();
+            dropDown.Dismiss();
             box.Focus();
         }
     }
