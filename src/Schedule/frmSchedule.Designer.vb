@@ -40,6 +40,7 @@ Partial Class frmSchedule
         Me.dgvMultiSchedule.Location = New System.Drawing.Point(0, 0)
         Me.dgvMultiSchedule.MultiSelect = False
         Me.dgvMultiSchedule.Name = "dgvMultiSchedule"
+        Me.dgvMultiSchedule.ReadOnly = True
         Me.dgvMultiSchedule.RowTemplate.Height = 23
         Me.dgvMultiSchedule.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgvMultiSchedule.Size = New System.Drawing.Size(344, 377)

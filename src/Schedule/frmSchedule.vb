@@ -167,7 +167,6 @@ Public Class frmSchedule
 
     Private Sub dgvMultiSchedule_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvMultiSchedule.CellDoubleClick
         If dgvMultiSchedule.SelectedRows.Count = 0 OrElse dgvMultiSchedule.SelectedRows(0).IsNewRow Then
-            dgvMultiSchedule.CancelEdit() ' 새 행(*)에는 예약이 없다 : 더블클릭이 시작한 편집만 취소한다
             Exit Sub
         End If
         ' 선택한 예약(SchNum) 불러오기 : 환자 정보는 잠그고, 빈 화면에서 예약된 검사만 채운다

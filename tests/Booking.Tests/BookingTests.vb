@@ -71,6 +71,18 @@ Public Class BookingTests
         Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, row))
     End Sub
 
+    ' 사용자의 더블클릭 : 포인터를 칸 위에 두고 누름·뗌·더블클릭·뗌 메시지를 그리드에 보낸다
+    Private Shared Sub UserDoubleClick(g As DataGridView, row As Integer)
+        Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(0, row, False)
+        Dim p As New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)
+        Cursor.Position = g.PointToScreen(p)
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each msg As Integer In {&H201, &H202, &H203, &H202}
+            wndProc.Invoke(g, New Object() {Message.Create(g.Handle, msg, New IntPtr(If(msg = &H202, 0, 1)), New IntPtr(p.Y << 16 Or p.X))})
+            Application.DoEvents()
+        Next
+    End Sub
+
     Private Shared Function RowCount(g As DataGridView) As Integer
         Return CType(g.DataSource, DataTable).Rows.Count
     End Function
@@ -147,16 +159,16 @@ Public Class BookingTests
         Assert.IsTrue(IsOpen(Of frmSchedule)())
         Assert.AreEqual(3, RowCount(frmSchedule.dgvMultiSchedule))
         Assert.AreEqual("", frmMain.lblHidden.Text)
-        ' 새 행(*)의 더블클릭(Mono 는 두 번째 누름에서 그 칸을 편집한다)은 아무것도 하지 않는다
+        ' 새 행(*)의 더블클릭은 두 번 해도 아무것도 하지 않는다 : 목록에 빈 행이 생기지 않는다
         Dim g As DataGridView = frmSchedule.dgvMultiSchedule
-        g.CurrentCell = g.Rows(g.NewRowIndex).Cells(0)
-        g.BeginEdit(False)
-        DoubleClickRow(g, g.NewRowIndex)
+        UserDoubleClick(g, g.NewRowIndex)
+        UserDoubleClick(g, g.NewRowIndex)
         Assert.IsTrue(IsOpen(Of frmSchedule)())
+        Assert.AreEqual(3, RowCount(g))
+        Assert.AreEqual(4, g.Rows.Count)
         Assert.AreEqual("", frmMain.lblHidden.Text)
-        ' 이어서 예약을 누르고 더블클릭하면 그 예약을 불러온다
-        g.CurrentCell = g.Rows(1).Cells(0)
-        Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 1))
+        ' 이어서 예약을 더블클릭하면 그 예약을 불러온다
+        UserDoubleClick(g, 1)
 
         Assert.IsFalse(IsOpen(Of frmSchedule)())
         Assert.AreEqual("4", frmMain.lblHidden.Text)
