@@ -121,6 +121,8 @@ namespace Schedule
 
 			myGraphics.ReleaseHdc(dc1);
 			memoryGM.ReleaseHdc(dc2);
+			memoryGM.Dispose();
+			myGraphics.Dispose();
 			Clipboard.SetDataObject(memoryImage);
 		}
 

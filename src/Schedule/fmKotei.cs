@@ -765,12 +765,9 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		cf = -1;
 	}
 	private void contextMenu1_Popup(object sender, System.EventArgs e) {
-		if(PassWordRight) {
-			smI8.Enabled = true;
-			smI9.Enabled = true;
-			smI10.Enabled = true;
-
-		}
+		smI8.Enabled = PassWordRight;
+		smI9.Enabled = PassWordRight;
+		smI10.Enabled = PassWordRight;
 		if(UnitBox[cf].FollowUp == -1) smI11.Enabled = false;
 		else smI11.Enabled = true;
 		smI7.Text = "1日追加";
@@ -815,7 +812,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 	}
 	//Flame01<Form resize 処理>
 	private void fmKotei_SizeChanged(object sender,System.EventArgs e) {
-		Edit = true;
+		if(FormInit && (RectWidth != Width || RectHeight != Height)) Edit = true;
 		if(UnitBox == null) return;
 		int tmh = HeightMargin + (pr.lblLines + pr.arParameter.Length )
 			                   * tbHeight.Height + pr.arParameter.Length;
@@ -927,7 +924,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
     tm_DrawLine.Start();
   }
   private void UnitBox_TextChanged(object sender, System.EventArgs e) {
-    f = System.Convert.ToInt32( ((TextBoxU)sender).Name );
+    int f = System.Convert.ToInt32( ((TextBoxU)sender).Name );
     // With titles shown, the bar text is kept empty and the title box owns the text.
     if(pr.ShowTitle) UnitBox[f].Text = "";
     else             pr.arParameter[f].Text = UnitBox[f].Text;
@@ -1157,8 +1154,6 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		if(pr.arParameter[cf].arParameter != null) {
 			if(MessageBox.Show("この工程（" + s +"）には子工程があります。\r\n子工程を削除しますか？",
 				"確認",MessageBoxButtons.OKCancel) != DialogResult.OK) return;
-			pr.arParameter[cf].arParameter = null;
-			pr.arParameter[cf].lblLines = 2;
 		}
 
 		if(MessageBox.Show("この工程（" +s + "）を削除しますか？",
@@ -1168,6 +1163,8 @@ public partial class fmKotei : System.Windows.Forms.Form {
 				          ,"確認",MessageBoxButtons.OK);
 			return;
 		}
+		pr.arParameter[cf].arParameter = null;
+		pr.arParameter[cf].lblLines = 2;
 		DeleteArParameter(pr,cf);
 		RectHeight -= UnitHeight;
 		SetWindowBounds();
@@ -1761,6 +1758,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 					DrawLine();
 					if(MessageBox.Show("工程が１日になった為、下位の工程を削除します。",
 						"確認",MessageBoxButtons.OKCancel) == DialogResult.Cancel) {
+						UnitBox[af].Width = (ts.Days + 1 ) * BoxPitch;
 						return  false;
 					}
 					else {
@@ -2118,6 +2116,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 
 		if(MessageBox.Show(tm + "を変更しますか？","確認"
 			,MessageBoxButtons.OKCancel) == DialogResult.Cancel) {
+			pl.Dispose();
 			SetLabelStyleFlat();
 			return;
 		}
@@ -2160,9 +2159,8 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		}
 		else if(McMode == "endday") {
 			if(med < ed) {
-				// The end-day checks pass msd, not med, to SearchIncludeUnit.
-				if(ConfirmGoOn("start",SearchIncludeUnit("end","",pr,msd),med.ToShortDateString()) == "cancel") return;
-				if(ConfirmGoOn("end",SearchIncludeUnit("start","",pr,msd),med.ToShortDateString()) == "cancel") return;
+				if(ConfirmGoOn("start",SearchIncludeUnit("end","",pr,med),med.ToShortDateString()) == "cancel") return;
+				if(ConfirmGoOn("end",SearchIncludeUnit("start","",pr,med),med.ToShortDateString()) == "cancel") return;
 				if(!CompulsiveChangeEndDay(pr,med)) return;
 			}
 			pr.EndDay  = med;
@@ -2266,7 +2264,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 					return false;
 				}
 				DeleteArParameter(prm,j);
-				RectHeight -= UnitHeight;
+				if(pr == prm) RectHeight -= UnitHeight;
 				SetWindowBounds();
 				i--;
 				if(i == 0) {
@@ -2288,14 +2286,14 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		int i = prm.arParameter.Length;
 		int j = 0;
 		while(j < i) {
-			if(pr.arParameter[j].lblLines < 3) CompulsiveChangeEndDay(prm.arParameter[j],day);
+			if(prm.arParameter[j].lblLines < 3) CompulsiveChangeEndDay(prm.arParameter[j],day);
 			if(day < prm.arParameter[j].StartDay)  {
 				if(pr == prm && pr.arParameter.Length == 1) {
 					MessageBox.Show("最後の工程は削除できません。","確認",MessageBoxButtons.OK);
 					return false;
 				}
 				DeleteArParameter(prm,j);
-				RectHeight -= UnitHeight;
+				if(pr == prm) RectHeight -= UnitHeight;
 				SetWindowBounds();
 				i--;
 				if(i == 0) {
@@ -2318,11 +2316,13 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		smI9_2.Checked   = false;
 		smI9_3.Checked   = false;
 		smI9_4.Checked   = false;
+		smI9_5.Checked   = false;
 		if(pr.arParameter[cf].cWidth == 0)smI9_0.Checked   = true;
 		if(pr.arParameter[cf].cWidth == 1)smI9_1.Checked   = true;
 		if(pr.arParameter[cf].cWidth == 2)smI9_2.Checked   = true;
 		if(pr.arParameter[cf].cWidth == 3)smI9_3.Checked   = true;
 		if(pr.arParameter[cf].cWidth == 4)smI9_4.Checked   = true;
+		if(pr.arParameter[cf].cWidth == 5)smI9_5.Checked   = true;
 	}
 	//工程追加メニューのクリック処理
 	private void menuItem1_Click(object sender, System.EventArgs e) {

@@ -117,6 +117,26 @@ namespace Schedule.Tests
 			t.Start();
 			return t;
 		}
+		/// <summary>次々に出るメッセージボックスへ、出た順に answers を返す。</summary>
+		static void Answer(params DialogResult[] answers)
+		{
+			int n = 0;
+			Form last = null;
+			System.Windows.Forms.Timer t = new System.Windows.Forms.Timer();
+			t.Interval = 100;
+			t.Tick += delegate
+			{
+				foreach (Form f in Application.OpenForms)
+				{
+					if (f.GetType().Name != "MessageBoxForm" || !f.Visible || f == last) continue;
+					last = f;
+					f.DialogResult = answers[n++];
+					if (n == answers.Length) { t.Stop(); t.Dispose(); }
+					return;
+				}
+			};
+			t.Start();
+		}
 		static SystemPrm8 ReadSp() { return (SystemPrm8)new c_Bfs(Env.SysPr).Read(); }
 
 		fmSchedule StartProgram(string arg)
@@ -288,6 +308,49 @@ namespace Schedule.Tests
 			Assert.AreEqual(3, pr.arParameter.Length);
 			Assert.AreEqual(1, pr.arParameter[2].Order, "右クリックした2本目の上に挿入");
 			Assert.AreEqual(2, pr.arParameter[1].Order);
+		}
+
+		// ---- 工程の編集 ----
+		[Test]
+		public void TypingInBarDoesNotStretchBarsWithoutPress()
+		{
+			fmKotei k = NewSheet("typing", Start, End);
+			Call(k, "lbl_AddUnit_MouseDown", Get(k, "lbl_AddUnit"), Click(MouseButtons.Left));
+			int width = Bar(k, 1).Width;
+			Bar(k, 1).Text = "a";
+			k.Refresh();	// 描画のたびに MouseMode は "stretch" になる
+			Call(k, "UnitBox_MouseMove", Bar(k, 0), new MouseEventArgs(MouseButtons.None, 0, 3, 5, 0));
+			Assert.AreEqual(width, Bar(k, 1).Width);
+		}
+
+		[Test]
+		public void CancelledDeletionKeepsBarAndItsSubSchedule()
+		{
+			fmKotei k = NewSheet("delete", Start, End);
+			Call(k, "lbl_AddUnit_MouseDown", Get(k, "lbl_AddUnit"), Click(MouseButtons.Left));
+			AddChild(k, 0);
+			Set(k, "cf", 0);
+			Answer(DialogResult.OK, DialogResult.Cancel);	// 子工程を削除：OK、工程を削除：キャンセル
+			Call(k, "smI4_Click", null, EventArgs.Empty);
+			Assert.AreEqual(2, Pr(k).arParameter.Length);
+			Assert.IsNotNull(Pr(k).arParameter[0].arParameter, "子工程は残る");
+		}
+
+		// ---- 期間変更 ----
+		[Test]
+		public void EndDayChangeWalksEachSubScheduleByItsOwnRows()
+		{
+			fmKotei k = NewSheet("endday", Start, End);
+			Parameter bar = Pr(k).arParameter[0];
+			bar.arParameter = new Parameter[] {
+				new Parameter(0, bar.StartDay, bar.StartDay, ""), new Parameter(1, bar.StartDay, bar.StartDay, "") };
+			Answer(DialogResult.OK);
+			Call(k, "lbl_EndDay_MouseDown", Get(k, "lbl_EndDay"), Click(MouseButtons.Left));
+			MonthCalendar mc = (MonthCalendar)Get(k, "Mc");
+			mc.SetDate(End.AddDays(-3));
+			Call(k, "Mc_Dataselected", mc, new DateRangeEventArgs(End.AddDays(-3), End.AddDays(-3)));
+			Assert.AreEqual(End.AddDays(-3), Pr(k).EndDay);
+			Assert.AreEqual(2, bar.arParameter.Length);
 		}
 
 		// ---- 子工程 ----
