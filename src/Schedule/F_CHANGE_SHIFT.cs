@@ -474,9 +474,9 @@ namespace SCHEDULE
                     return flag;
                 }
                 string date = DBUtility.SETCSS.GetSysDate_yyyyMMdd_hhmmss();
-                // "Today" is the server time including the time of day, not midnight.
+                // "Today" is the server date; only the dates are compared, not the time of day.
                 DateTime today = Convert.ToDateTime(date) ;
-                if (this.de_REQUEST_DATE.DateTime < today)
+                if (this.de_REQUEST_DATE.DateTime.Date < today.Date)
                 { MessageBox.Show("申请日期不能早于今天！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                     this.de_REQUEST_DATE.Focus();
                     flag = false;
@@ -500,7 +500,7 @@ namespace SCHEDULE
                     }
                     date = DBUtility.SETCSS.GetSysDate_yyyyMMdd_hhmmss();
                     today = Convert.ToDateTime(date);
-                    if (this.de_ADJU_DATE.DateTime < today)
+                    if (this.de_ADJU_DATE.DateTime.Date < today.Date)
                     {
                         MessageBox.Show("调班日期不能早于今天！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                         this.de_ADJU_DATE.Focus();

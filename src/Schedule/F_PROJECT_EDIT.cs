@@ -62,13 +62,19 @@ namespace SCHEDULE
             //切换到客户数据库
             DBUtility.PubConstant.ConnectionString = Management.strCONSQL_CUST;
             DBUtility.DbHelperSQL.connectionString = Management.strCONSQL_CUST;
-            // Only rows matching this filter can be picked. EditValue is matched against
-            // BELRONIX_CUST_GUID, so an edited project whose customer fails the filter shows no
-            // name.
-            editPro.Properties.DataSource = SCHEDULE_LOGIC.GetCustList(" GENE_OPER_YN='Y' AND USE_YN='Y'").Tables[0];
-            //重置新OA数据库
-            DBUtility.PubConstant.ConnectionString = Management.strCONSQL_OA;
-            DBUtility.DbHelperSQL.connectionString = Management.strCONSQL_OA;
+            try
+            {
+                // Only rows matching this filter can be picked. EditValue is matched against
+                // BELRONIX_CUST_GUID, so an edited project whose customer fails the filter shows no
+                // name.
+                editPro.Properties.DataSource = SCHEDULE_LOGIC.GetCustList(" GENE_OPER_YN='Y' AND USE_YN='Y'").Tables[0];
+            }
+            finally
+            {
+                //重置新OA数据库
+                DBUtility.PubConstant.ConnectionString = Management.strCONSQL_OA;
+                DBUtility.DbHelperSQL.connectionString = Management.strCONSQL_OA;
+            }
             this.IsAdd = isAdd;
             this.Model = model;
             // In add mode nothing is pre-filled, and the title keeps the designer text for adding.
@@ -280,7 +286,7 @@ namespace SCHEDULE
                                 T_ALL_OPER_LOG logModel = new T_ALL_OPER_LOG();
                                 logModel.LOG_GUID = Guid.NewGuid();
                                 logModel.SOUR_CODE = model.PROJECT_GUID.ToString();
-                                logModel.OPER_TYPE = "SHIFT";
+                                logModel.OPER_TYPE = "PROJECT";
                                 logModel.OPER_PERN_GUID = new Guid(Management.strUSERGUID);
                                 // Each key must already exist in LogLst, which the constructor
                                 // filled when the form opened.

@@ -140,7 +140,10 @@ namespace SCHEDULE
                if (i1 > 0)
                    Management.proMess("修改成功！");
                else
+               {
                    Management.proMess("修改失败！");
+                   return;
+               }
                this.DialogResult = DialogResult.Yes;
                this.Close();
             }

@@ -135,8 +135,8 @@ namespace SCHEDULE
                         info.END_TIME = new DateTime(2012, 1, 1, hour, minute, second);
                         int city = cbe_CITY.SelectedIndex;
                         // Combo index maps to the code by position: 0 is BJ, 1 is DL, anything
-                        // else, including -1 for typed text not in the list, becomes SH.
-                        // Reordering the combo items changes the codes saved.
+                        // else becomes SH. Typed text not in the list (-1) is rejected by
+                        // ValidateData. Reordering the combo items changes the codes saved.
                         info.CITY_CODE = (city == 0) ? "BJ" : (city==1)?"DL":"SH";
                         info.REMARK = memo_REMARK.Text.Trim();
                         info.CREATE_PERN_GUID = new Guid(Management.strUSERGUID);
@@ -255,7 +255,7 @@ namespace SCHEDULE
                 result = false;
                 return result;
             }
-            else if (string.IsNullOrEmpty(cbe_CITY.Text.Trim()))
+            else if (string.IsNullOrEmpty(cbe_CITY.Text.Trim()) || cbe_CITY.SelectedIndex == -1)
             {
                 MessageBox.Show("请选择地区！", "提示",
                         MessageBoxButtons.OK,

@@ -28,11 +28,17 @@ namespace SCHEDULE
             // restore having happened.
             PubConstant.ConnectionString = Management.strCONSQL_CUST;
             DbHelperSQL.connectionString = Management.strCONSQL_CUST;
-            // Only shops that belong to the given customer and have USE_YN='Y' are offered in the
-            // picker.
-            this.editShop.Properties.DataSource = SCHEDULE_LOGIC.GetOnlineShopList(string.Format(" BELRONIX_CUST_GUID='{0}' AND USE_YN='Y'", BELRONIX_CUST_GUID)).Tables[0];
-            PubConstant.ConnectionString = Management.strCONSQL_OA;
-            DbHelperSQL.connectionString = Management.strCONSQL_OA;
+            try
+            {
+                // Only shops that belong to the given customer and have USE_YN='Y' are offered in the
+                // picker.
+                this.editShop.Properties.DataSource = SCHEDULE_LOGIC.GetOnlineShopList(string.Format(" BELRONIX_CUST_GUID='{0}' AND USE_YN='Y'", BELRONIX_CUST_GUID)).Tables[0];
+            }
+            finally
+            {
+                PubConstant.ConnectionString = Management.strCONSQL_OA;
+                DbHelperSQL.connectionString = Management.strCONSQL_OA;
+            }
             // The shop can be picked only when adding. When editing it stays fixed, because the
             // update reloads the record by the original ONLINE_SHOP_GUID.
             if (isAdd)
@@ -138,8 +144,8 @@ namespace SCHEDULE
         }
 
         /// <summary>
-        /// Any error while loading shop types is swallowed, and the type drop-down is left without
-        /// data.
+        /// An error while loading shop types is logged and reported, and the type drop-down is left
+        /// without data.
         /// </summary>
         private void F_SHOP_EDIT_Load(object sender, EventArgs e)
         {
@@ -147,7 +153,11 @@ namespace SCHEDULE
             {
                 this.BindShopTypeList();
             }
-            catch { }
+            catch (Exception ex)
+            {
+                string eventNumber = Log.WriteExceptionLog(Management.strUSERNAME, this.Text, ex.ToString());
+                Log.ShowExceptionMessage(eventNumber);
+            }
         }
 
         /// <summary>
@@ -363,7 +373,7 @@ namespace SCHEDULE
                             T_ALL_OPER_LOG logModel = new T_ALL_OPER_LOG();
                             logModel.LOG_GUID = Guid.NewGuid();
                             logModel.SOUR_CODE = model.ONLINE_SHOP_GUID.ToString();
-                            logModel.OPER_TYPE = "SHIFT";
+                            logModel.OPER_TYPE = "ONLINE_SHOP";
                             logModel.OPER_PERN_GUID = new Guid(Management.strUSERGUID);
                             // New values are taken from the trimmed model, so a stored value
                             // differing only by surrounding spaces counts as changed.

@@ -178,9 +178,10 @@ namespace SCHEDULE {
         /// <returns></returns>
         public static DateTime GetRiQi(DateTime tim) {
 
-            // DayOfWeek is numbered Sunday=0 through Saturday=6, so for Monday..Saturday, 7 - i is
-            // the distance to the following Sunday, e.g. Wednesday (3) adds 4 days.
-            int i = Convert.ToInt32(tim.DayOfWeek);
+            // DayOfWeek is numbered Sunday=0 through Saturday=6; Sunday is counted as 7, the last
+            // day of its Monday-start week, so 7 - i is the distance to that week's Sunday, e.g.
+            // Wednesday (3) adds 4 days and Sunday adds none.
+            int i = tim.DayOfWeek == DayOfWeek.Sunday ? 7 : Convert.ToInt32(tim.DayOfWeek);
             int f = -1 * i + 1;//获取周一日控
             int l = 7 - i;//获取周日日期
             // weekTime1 (the Monday) is computed but only the Sunday is returned.
@@ -224,12 +225,12 @@ namespace SCHEDULE {
                     break;
             }
             // Turns the day-of-year into a month and day by subtracting whole months until the
-            // remainder fits in month i.
+            // remainder fits in month i; a remainder equal to the month's length is its last day.
             int i = 1;
             for (; i < 13; i++)//年的月份
             {
                 int daysinMonth = DateTime.DaysInMonth(year, i);
-                if (days >= daysinMonth) {
+                if (days > daysinMonth) {
                     days -= daysinMonth;
                 } else {
                     break;

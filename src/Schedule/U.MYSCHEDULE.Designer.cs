@@ -558,6 +558,7 @@ namespace SCHEDULE
             // gridColumn_ADJU_EMP_GUID
             // 
             this.gridColumn_ADJU_EMP_GUID.Caption = "调换员工编号";
+            this.gridColumn_ADJU_EMP_GUID.FieldName = "ADJU_EMP_GUID";
             this.gridColumn_ADJU_EMP_GUID.Name = "gridColumn_ADJU_EMP_GUID";
             this.gridColumn_ADJU_EMP_GUID.Width = 84;
             // 

@@ -1839,6 +1839,7 @@ namespace SCHEDULE
                 {
                     this.QueryData();
                 }
+                fPJ.Dispose();
             }
             catch (Exception exc)
             {
@@ -1869,6 +1870,7 @@ namespace SCHEDULE
                         {
                             this.QueryData();
                         }
+                        fPJ.Dispose();
                     }
                 }
             }
@@ -1899,13 +1901,13 @@ namespace SCHEDULE
                         // and the catch below reports it.
                         Guid? PROJECT_GUID = (Guid)this.gv_Project.GetRowCellValue(index, "PROJECT_GUID");
                         T_PROJECT project = SCHEDULE_LOGIC.GetProjectModel(PROJECT_GUID.ToString());
-                        project.USE_YN = "N";
-                        // strUSERGUID must be a GUID string, set through setManage beforehand.
-                        // Otherwise the Guid constructor throws.
-                        project.MODIFY_PERN_GUID = new Guid(Management.strUSERGUID);
                         int resDelete = -1;
                         if (project != null)
                         {
+                            project.USE_YN = "N";
+                            // strUSERGUID must be a GUID string, set through setManage beforehand.
+                            // Otherwise the Guid constructor throws.
+                            project.MODIFY_PERN_GUID = new Guid(Management.strUSERGUID);
                             resDelete = SCHEDULE_LOGIC.UpdateProject(project);
                         }
                         // The operation log and the success message appear only when the update
@@ -1968,6 +1970,7 @@ namespace SCHEDULE
                     {
                         this.BindShopList();
                     }
+                    fShop.Dispose();
                 }
                 else
                 {
@@ -2006,6 +2009,7 @@ namespace SCHEDULE
                     {
                         this.BindShopList();
                     }
+                    fShop.Dispose();
                 }
                 else
                 {
@@ -2036,11 +2040,11 @@ namespace SCHEDULE
                         {
                             string ONLINE_SHOP_GUID = this.gv_Shop.GetRowCellValue(index, "ONLINE_SHOP_GUID").ToString();
                             T_ONLINE_SHOP model = SCHEDULE_LOGIC.GetOnlineShopModel(ONLINE_SHOP_GUID.ToString());
-                            model.USE_YN = "N";
-                            model.MODIFY_PERN_GUID = new Guid(Management.strUSERGUID);
                             int resDelete = -1;
                             if (model != null)
                             {
+                                model.USE_YN = "N";
+                                model.MODIFY_PERN_GUID = new Guid(Management.strUSERGUID);
                                 resDelete = SCHEDULE_LOGIC.UpdateOnlineShop(model);
                             }
                             if (resDelete > 0)
@@ -2100,6 +2104,7 @@ namespace SCHEDULE
                     {
                         this.BindChatNo();
                     }
+                    fChatNO.Dispose();
                 }
                 else
                 {
@@ -2137,6 +2142,7 @@ namespace SCHEDULE
                     {
                         this.BindChatNo();
                     }
+                    fChatNO.Dispose();
                 }
                 else
                 {
@@ -2198,8 +2204,8 @@ namespace SCHEDULE
             try
             {
                 // When a project row has focus, every edit button is enabled and all four child
-                // grids are rebound from it. Without one, they are disabled, the child grids are
-                // cleared and the tab captions fall back to their plain text.
+                // grids are rebound from it. Without one, all but Add Project are disabled, the
+                // child grids are cleared and the tab captions fall back to their plain text.
                 int index = this.gv_Project.FocusedRowHandle;
                 if (index >= 0 && this.gv_Project.SelectedRowsCount > 0)
                 {
@@ -2229,7 +2235,7 @@ namespace SCHEDULE
                 }
                 else
                 {
-                    this.btn_AddProject.Enabled = false;
+                    this.btn_AddProject.Enabled = true;
                     this.btn_ModifyProject.Enabled = false;
                     this.btn_DeleteProject.Enabled = false;
 
@@ -2543,6 +2549,7 @@ namespace SCHEDULE
                         }
                         this.BindShiftList();
                     }
+                    fCsl.Dispose();
                 }
                 else
                 {
@@ -2632,6 +2639,7 @@ namespace SCHEDULE
                             // no prompt is shown.
                             this.BindEmpList();
                         }
+                        fCsl.Dispose();
                     }
                 }
             }

@@ -56,10 +56,12 @@ namespace SCHEDULE
                     WEEK_BEGIN_TIME = grdHeader.GetRowCellValue(focusedRowHandle, "WEEK_BEGIN_TIME").ToString();
                 }
 
-                F_SCHEDULE_ADD form = new F_SCHEDULE_ADD();
-                if (form.ShowDialog() != DialogResult.Yes)
+                using (F_SCHEDULE_ADD form = new F_SCHEDULE_ADD())
                 {
-                    return;
+                    if (form.ShowDialog() != DialogResult.Yes)
+                    {
+                        return;
+                    }
                 }
                 // Reloading resets paging to page 1, so the previous row handle may no longer
                 // exist; focus is restored by week start when known.
@@ -134,13 +136,15 @@ namespace SCHEDULE
 
 
 
-                F_SCHEDULE_UPDATE form = new F_SCHEDULE_UPDATE();
-                form.pro_guid = PROJECT_GUID;
-                form.pro_name = grdHeader.GetFocusedRowCellValue("PROJECT_NAME").ToString();
-                form.wsguid = grdHeader.GetFocusedRowCellValue("WS_GUID_STR").ToString();
-                if (form.ShowDialog() != DialogResult.Yes)
+                using (F_SCHEDULE_UPDATE form = new F_SCHEDULE_UPDATE())
                 {
-                    return;
+                    form.pro_guid = PROJECT_GUID;
+                    form.pro_name = grdHeader.GetFocusedRowCellValue("PROJECT_NAME").ToString();
+                    form.wsguid = grdHeader.GetFocusedRowCellValue("WS_GUID_STR").ToString();
+                    if (form.ShowDialog() != DialogResult.Yes)
+                    {
+                        return;
+                    }
                 }
                 btn_qry_ItemClick(null, null);
                 if (WEEK_BEGIN_TIME != "")
@@ -430,9 +434,9 @@ namespace SCHEDULE
 
         private void btn_ok_Click(object sender, EventArgs e)
         {
-            // The mask allows only digits, but a number outside 1..m_PageCount is passed on as
-            // typed.
-            m_PageCurrent = Convert.ToInt32(txt_pagecurrent.EditValue);
+            // The mask allows only digits; a number outside 1..m_PageCount is brought to the
+            // nearest page.
+            m_PageCurrent = Math.Max(1, Math.Min(m_PageCount, Convert.ToInt32(txt_pagecurrent.EditValue)));
             this.Cursor = Cursors.WaitCursor;
             QueryData(Convert.ToInt32(num_pagerowcount.EditValue));
             this.Cursor = Cursors.Default;

@@ -377,7 +377,7 @@ namespace SCHEDULE
             // 
             this.bbi_Search.Caption = "查询";
             this.bbi_Search.Id = 84;
-            this.bbi_Search.LargeImageIndex = 21;
+            this.bbi_Search.LargeImageIndex = 20;
             this.bbi_Search.Name = "bbi_Search";
             this.bbi_Search.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this.bbi_Search_ItemClick);
             // 
@@ -385,7 +385,7 @@ namespace SCHEDULE
             // 
             this.bbi_Reset.Caption = "重置";
             this.bbi_Reset.Id = 85;
-            this.bbi_Reset.LargeImageIndex = 20;
+            this.bbi_Reset.LargeImageIndex = 21;
             this.bbi_Reset.Name = "bbi_Reset";
             this.bbi_Reset.ItemClick += new DevExpress.XtraBars.ItemClickEventHandler(this.bbi_Reset_ItemClick);
             // 

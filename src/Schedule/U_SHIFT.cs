@@ -128,21 +128,21 @@ namespace SCHEDULE
             }
             if (MessageBox.Show("是否删除？", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.Yes)
             {
-                // The values come from the first selected row. With multi-select this can differ
-                // from the focused row checked above.
-                int selectRow = grdHeader.GetSelectedRows()[0];
+                // The values come from the focused row checked above, the row the user sees as
+                // current, even when the selection differs or is empty.
+                int selectRow = iRow;
                 // This direct cast requires the SHIFT_GUID column to hold a Guid value, not a
                 // string.
                 Guid guid = (Guid)grdHeader.GetRowCellValue(selectRow, "SHIFT_GUID");
                 string strShiftName = grdHeader.GetRowCellValue(selectRow, "SHIFT_NAME").ToString();
                 string strRemark = grdHeader.GetRowCellValue(selectRow, "REMARK").ToString();
                 T_SHIFT model = SCHEDULE_LOGIC.GetShiftModel(guid.ToString());
-                // Deleting is a soft retire: the row stays and USE_YN is set to "N" through the
-                // normal update.
-                model.USE_YN = "N";
                 int iResult = -1;
                 if (model != null)
                 {
+                    // Deleting is a soft retire: the row stays and USE_YN is set to "N" through the
+                    // normal update.
+                    model.USE_YN = "N";
                     iResult = SCHEDULE_LOGIC.UpdateShift(model);
                 }
 
@@ -282,10 +282,10 @@ namespace SCHEDULE
         {
             try
             {
-                // Add and Modify are enabled only while at least one row is selected.
+                // Modify is enabled only while at least one row is selected; Add needs no row.
                 if (grdHeader.SelectedRowsCount == 0)
                 {
-                    bbi_Add.Enabled = false;
+                    bbi_Add.Enabled = true;
                     bbi_Modify.Enabled = false;
                 }
                 else

@@ -384,6 +384,20 @@ namespace Shift.Tests
         }
 
         [Test]
+        public void WeekStartingOnTheLastDayOfAMonth()
+        {
+            // 2022 年 1 月 1 日是星期六，第 5 周从 1 月 31 日（月末）开始
+            Assert.AreEqual(new DateTime(2022, 1, 31), Management.GetWeekTime(2022, 5));
+        }
+
+        [Test]
+        public void SundayBelongsToItsOwnWeek()
+        {
+            Assert.AreEqual(new DateTime(2024, 3, 10), Management.GetRiQi(new DateTime(2024, 3, 10)));
+            Assert.AreEqual(new DateTime(2024, 3, 10), Management.GetRiQi(new DateTime(2024, 3, 6)));
+        }
+
+        [Test]
         public void OperationLogRecordsOnlyChangedFields()
         {
             string source = Guid.NewGuid().ToString();

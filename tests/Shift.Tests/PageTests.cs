@@ -5,7 +5,9 @@ using System.Data;
 using System.Linq;
 using System.Threading;
 using System.Windows.Forms;
+using System.Data.SqlClient;
 using BASE_LOGIC;
+using DBUtility;
 using DevExpress.XtraEditors;
 using DevExpress.XtraGrid.Views.Grid;
 using NUnit.Framework;
@@ -341,6 +343,139 @@ namespace Shift.Tests
             Assert.AreEqual("Y", model.APPR_STUS);
             Assert.AreEqual("Y", model.ADJU_WS_STUS);
             Assert.AreEqual(LiNa, model.ADJU_EMP_GUID);
+        }
+
+        [Test]
+        public void ShiftWithRegionNotInTheListIsRefused()
+        {
+            U_SHIFT page = SignIn(new U_SHIFT(), ZhangWei, "张伟", "E001");
+            using (Ui.Host(page))
+            {
+                string name = "夜班" + Unique();
+                Ui.OnDialog<F_SHIFT_EDIT>(f =>
+                {
+                    Ui.Get<TextEdit>(f, "txt_SHIFT_NAME").Text = name;
+                    Ui.Get<ComboBoxEdit>(f, "cbe_CITY").Text = "广州";
+                    Ui.Get<TimeEdit>(f, "te_BEGIN_TIME").Time = DateTime.Today.AddHours(8);
+                    Ui.Get<TimeEdit>(f, "te_END_TIME").Time = DateTime.Today.AddHours(16);
+                    Ui.Invoke(f, "btn_ok_Click");
+                    f.Close();
+                });
+                Ui.Click(page, "bbi_Add_ItemClick");
+                CollectionAssert.Contains(Ui.Messages, "请选择地区！");
+                Assert.AreEqual(0, SCHEDULE_LOGIC.GetShiftList(new Hashtable { { "SHIFT_NAME", name } }).Tables[0].Rows.Count);
+            }
+        }
+
+        [Test]
+        public void DeleteRetiresTheFocusedShiftAndSkipsOneAlreadyGone()
+        {
+            Guid focused = NewShift(6, 7), selected = NewShift(7, 8), gone = NewShift(8, 9);
+            U_SHIFT page = SignIn(new U_SHIFT(), ZhangWei, "张伟", "E001");
+            using (Ui.Host(page))
+            {
+                GridView grid = Ui.Get<GridView>(page, "grdHeader");
+                Focus(grid, Row(grid, "SHIFT_GUID", focused));
+                grid.ClearSelection();
+                grid.SelectRow(Row(grid, "SHIFT_GUID", selected));
+                Ui.Click(page, "bbi_Delete_ItemClick");
+                Assert.AreEqual("N", SCHEDULE_LOGIC.GetShiftModel(focused.ToString()).USE_YN);
+                Assert.AreEqual("Y", SCHEDULE_LOGIC.GetShiftModel(selected.ToString()).USE_YN);
+
+                // 列表里还在、库里已被删掉的班次：删除什么也不做
+                Focus(grid, Row(grid, "SHIFT_GUID", gone));
+                DbHelperSQL.ExecuteSql("DELETE FROM T_SHIFT WHERE SHIFT_GUID=@S", new SqlParameter("@S", gone));
+                Ui.Click(page, "bbi_Delete_ItemClick");
+                Assert.AreEqual(1, Ui.Messages.Count(m => m == "删除成功！"));
+            }
+        }
+
+        [Test]
+        public void ProjectAndShopEditsAreLoggedUnderTheirOwnTypes()
+        {
+            Guid cust = new Guid("0c000002-0000-4000-a000-000000000002"), shop = new Guid("05000003-0000-4000-a000-000000000003");
+            T_PROJECT p = new T_PROJECT { PROJECT_GUID = Guid.NewGuid(), PROJECT_NAME = "优品家居", PJ_MANAGER_GUID = ZhangWei, BELRONIX_CUST_GUID = cust, USE_YN = "Y" };
+            SCHEDULE_LOGIC.AddProject(p);
+            SCHEDULE_LOGIC.AddOnlineShop(new T_ONLINE_SHOP { ONLINE_SHOP_GUID = shop, PROJECT_GUID = p.PROJECT_GUID, ONLINE_SHOP_NAME = "优品家居京东专营店", ONLINE_SHOP_TYPE_GUID = Taobao, USE_YN = "Y" });
+            U_SCHEDULECONFIG page = SignIn(new U_SCHEDULECONFIG(), ZhangWei, "张伟", "E001");
+            page.setManagConSql(OaConnection, CustConnection);
+            using (Ui.Host(page))
+            {
+                GridView projects = Ui.Get<GridView>(page, "gv_Project");
+                Focus(projects, Row(projects, "PROJECT_GUID", p.PROJECT_GUID));
+                Ui.OnDialog<F_PROJECT_EDIT>(f =>
+                {
+                    Ui.Get<TextEdit>(f, "txt_ProjectAddress").Text = "上海市";
+                    Ui.Invoke(f, "btn_ok_Click");
+                });
+                Ui.Click(page, "btn_ModifyProject_Click");
+                Focus(projects, Row(projects, "PROJECT_GUID", p.PROJECT_GUID));
+                GridView shops = Ui.Get<GridView>(page, "gv_Shop");
+                Focus(shops, Row(shops, "ONLINE_SHOP_GUID", shop));
+                Ui.OnDialog<F_SHOP_EDIT>(f =>
+                {
+                    Ui.Get<TextEdit>(f, "txt_NICK").Text = "优品";
+                    Ui.Invoke(f, "btn_ok_Click");
+                });
+                Ui.Click(page, "btn_ModifyShop_Click");
+                CollectionAssert.Contains(Ui.Messages, "修改成功！");
+                Assert.AreEqual(1, BASE_LOG.GetBaseOperLogList(p.PROJECT_GUID.ToString(), "PROJECT").Tables[0].Rows.Count);
+                Assert.AreEqual(1, BASE_LOG.GetBaseOperLogList(shop.ToString(), "ONLINE_SHOP").Tables[0].Rows.Count);
+
+                // 过滤后没有项目行有焦点，新增项目不需要焦点行
+                ((DataView)Ui.Get<DevExpress.XtraGrid.GridControl>(page, "gc_Project").DataSource).RowFilter = "PROJECT_NAME = '无此项目'";
+                Application.DoEvents();
+                Assert.IsTrue(Ui.Get<SimpleButton>(page, "btn_AddProject").Enabled);
+            }
+        }
+
+        [Test]
+        public void UnreachableCustomerDatabaseLeavesTheOaConnection()
+        {
+            string cust = Management.strCONSQL_CUST;
+            Management.strCONSQL_OA = OaConnection;
+            Management.strCONSQL_CUST = "Data Source=127.0.0.1,1;Initial Catalog=CUST;User ID=sa;Password=sa;Pooling=false;Connect Timeout=2";
+            try
+            {
+                Assert.Catch(() => new F_PROJECT_EDIT(true, null));
+                Assert.AreEqual(OaConnection, DbHelperSQL.connectionString);
+                Assert.Catch(() => new F_SHOP_EDIT(true, HuacaiCust, new T_ONLINE_SHOP()));
+                Assert.AreEqual(OaConnection, DbHelperSQL.connectionString);
+            }
+            finally
+            {
+                Management.strCONSQL_CUST = cust;
+                PubConstant.ConnectionString = DbHelperSQL.connectionString = OaConnection;
+            }
+        }
+
+        [Test]
+        public void SwapRequestForTodayIsAccepted()
+        {
+            Guid night = NewShift(0, 1), late = NewShift(22, 23);
+            Guid project = NewProject(night, WangFang, LiNa);
+            SCHEDULE_LOGIC.AddProjectShiftModel(new T_PROJECT_SHIFT { PROJECT_GUID = project, SHIFT_GUID = late, USE_YN = "Y" });
+            DateTime monday = DateTime.Today.AddDays(-(((int)DateTime.Today.DayOfWeek + 6) % 7));
+            SCHEDULE_LOGIC.AddWeek(project, monday, new List<Guid> { WangFang, LiNa }, ZhangWei);
+            U_MYSCHEDULE page = SignIn(new U_MYSCHEDULE(), WangFang, "王芳", "E003");
+            using (Ui.Host(page))
+            {
+                // 今天零点开始的班次，服务器时间已过零点；调班日期从日期框选今天（零点）
+                DevExpress.XtraScheduler.SchedulerControl calendar = Ui.Get<DevExpress.XtraScheduler.SchedulerControl>(page, "schedulerControl");
+                DevExpress.XtraScheduler.AppointmentStorage shifts = calendar.Storage.Appointments;
+                Ui.Get<List<DevExpress.XtraScheduler.Appointment>>(calendar, "selected")
+                    .Add(Enumerable.Range(0, shifts.Count).Select(i => shifts[i]).First(a => a.Start == DateTime.Today));
+                Ui.OnDialog<F_CHANGE_SHIFT>(f =>
+                {
+                    Ui.Get<GridLookUpEdit>(f, "glue_REQUEST_SHIFT").EditValue = night.ToString();
+                    Ui.Get<DateEdit>(f, "de_ADJU_DATE").DateTime = DateTime.Today;
+                    Ui.Get<GridLookUpEdit>(f, "glue_ADJU_SHIFT").EditValue = late.ToString();
+                    Ui.Get<GridLookUpEdit>(f, "glue_ADJU_EMP").EditValue = LiNa.ToString();
+                    Ui.Invoke(f, "btn_ok_Click");
+                });
+                Ui.Click(page, "tsmi_ChangeShift_Click");
+                CollectionAssert.Contains(Ui.Messages, "申请成功请等待审核！");
+            }
         }
     }
 }
