@@ -62,7 +62,7 @@ VALUES ('10002', 1, 1, 0, CONVERT(varchar(10), DATEADD(day, 3, GETDATE()), 23), 
     0, 0, 0, 0, 1, 0, 0, 1, 0, N'', CONVERT(varchar(10), DATEADD(day, 3, GETDATE()), 23), '10:00:02', 0,
     1, 0, 0, 0, 0, 0, CONVERT(varchar(10), DATEADD(day, 3, GETDATE()), 23));
 
--- 10003 : 예약 여러 개
+-- 10003 : 예약 여러 개 (하나는 간 초음파만)
 INSERT INTO tblSchedule (ChtNum, GastroYN, GastroSumyeon, GastroJijeong, GastroDate, GastroTime, ColonoYN, ColonoSumyeon, ColonoJijeong, ColonoDate, ColonoTime,
     SonoCarotid, SonoThyroid, SonoEcho, SonoBreast, SonoAbd, SonoPubic, SonoPros, SonoLiver, SonoEtc, SonoEtcNam, SonoDate, SonoTime, SonoRoom,
     FirstCXR, FirstMAMMO, FirstPAP, FirstSOB, FirstTExam, FirstEpl, FirstDate)
@@ -79,7 +79,7 @@ INSERT INTO tblSchedule (ChtNum, GastroYN, GastroSumyeon, GastroJijeong, GastroD
     SonoCarotid, SonoThyroid, SonoEcho, SonoBreast, SonoAbd, SonoPubic, SonoPros, SonoLiver, SonoEtc, SonoEtcNam, SonoDate, SonoTime, SonoRoom,
     FirstCXR, FirstMAMMO, FirstPAP, FirstSOB, FirstTExam, FirstEpl, FirstDate)
 VALUES ('10003', 3, 0, 0, CONVERT(varchar(10), DATEADD(day, 7, GETDATE()), 23), '', 3, 0, 0, CONVERT(varchar(10), DATEADD(day, 7, GETDATE()), 23), '',
-    0, 1, 0, 0, 0, 0, 0, 0, 0, N'', CONVERT(varchar(10), DATEADD(day, 7, GETDATE()), 23), '14:00:01', 1,
+    0, 0, 0, 0, 0, 0, 0, 1, 0, N'', CONVERT(varchar(10), DATEADD(day, 7, GETDATE()), 23), '14:00:01', 1,
     0, 0, 0, 0, 0, 0, CONVERT(varchar(10), DATEADD(day, 7, GETDATE()), 23));
 
 -- 10004 : 예약 하나 (기타 초음파, 자궁경부·분변잠혈)

@@ -104,6 +104,7 @@ Partial Class frmCheck
         '
         'dgvCheck
         '
+        Me.dgvCheck.AllowUserToAddRows = False
         Me.dgvCheck.BackgroundColor = System.Drawing.SystemColors.Control
         Me.dgvCheck.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvCheck.Dock = System.Windows.Forms.DockStyle.Fill

@@ -71,8 +71,9 @@ Public Class frmCheck
         Dim strSqlSch As String
         Dim iSch As Integer
 
-        ' With no row selected the window stays open and the closing state is unchanged.
-        If dgvCheck.SelectedRows.Count = 0 Then
+        ' A double-click on the header picks nobody: the window stays open and the closing state is
+        ' unchanged.
+        If e.RowIndex < 0 Then
             Exit Sub
         End If
 
@@ -83,12 +84,12 @@ Public Class frmCheck
         ' Stored chart numbers are right-aligned in 14 characters, so the trimmed grid value gets
         ' leading spaces to match exactly. For example, "12345" (5 characters) gets 9 spaces. At
         ' 14 characters or more the loop adds nothing.
-        ichtNum = Len(Trim(dgvCheck.SelectedRows(0).Cells(0).Value))
+        ichtNum = Len(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value))
         iBlank = 14 - ichtNum
         For i As Integer = 1 To iBlank
             strBlank = strBlank & " "
         Next
-        strSql = "select PbsChtNum, PbsPatNam, PbsResNum, PbsDtlAdr, PbsCelPhn from PbsInf where PbsChtNum = '" & strBlank & Replace(Trim(dgvCheck.SelectedRows(0).Cells(0).Value), "'", "''") & "' order by PbsResNum DESC"
+        strSql = "select PbsChtNum, PbsPatNam, PbsResNum, PbsDtlAdr, PbsCelPhn from PbsInf where PbsChtNum = '" & strBlank & Replace(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value), "'", "''") & "' order by PbsResNum DESC"
         Dim Cdp As New CDB(GetConnectionString2())
         Dim dt As DataTable = Cdp.GetDataTable(strSql)
         ' If no row comes back or a column cannot be converted, the message is shown and the name
@@ -100,8 +101,8 @@ Public Class frmCheck
             ' The 13-digit number is shown as 6 digits, a hyphen, then 7 digits. For example,
             ' "9001011234567" becomes "900101-1234567".
             frmMain.txtResNum.Text = Mid(dt.Rows(0)("PbsResNum"), 1, 6) & "-" & Mid(dt.Rows(0)("PbsResNum"), 7, 7)
-            frmMain.txtHphNum.Text = dt.Rows(0)("PbsCelPhn")
-            frmMain.txtAddr.Text = dt.Rows(0)("PbsDtlAdr")
+            frmMain.txtHphNum.Text = dt.Rows(0)("PbsCelPhn") & ""
+            frmMain.txtAddr.Text = dt.Rows(0)("PbsDtlAdr") & ""
 
             ' The seventh digit encodes gender: 1, 3, 5 and 7 give M; 2, 4, 6 and 8 give F;
             ' anything else, including a short or blank number, gives "?".
@@ -380,6 +381,7 @@ Public Class frmCheck
         frmMain.chbSOB.Enabled = True
         frmMain.chbTExam.Enabled = True
         frmMain.chbEpl.Enabled = True
+        frmMain.dtpFirst.Enabled = True
         If frmMain.chbCXR.Checked = False And frmMain.chbMAMMO.Checked = False And frmMain.chbPAP.Checked = False _
             And frmMain.chbSOB.Checked = False And frmMain.chbTExam.Checked = False And frmMain.chbEpl.Checked = False Then
             frmMain.dtpFirst.Enabled = False

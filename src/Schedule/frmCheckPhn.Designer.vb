@@ -86,6 +86,7 @@ Partial Class frmCheckPhn
 		'
 		'dgvCheck
 		'
+		Me.dgvCheck.AllowUserToAddRows = False
 		Me.dgvCheck.BackgroundColor = System.Drawing.SystemColors.Control
 		Me.dgvCheck.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
 		Me.dgvCheck.Dock = System.Windows.Forms.DockStyle.Fill

@@ -73,12 +73,17 @@ Public Class frmCheckPhn
     End Sub
 
     Private Sub dgvCheck_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvCheck.CellDoubleClick
-		' This is set before anything else, so the Me.Close at the end of this handler always
+		' A double-click on the header picks nobody.
+		If e.RowIndex < 0 Then
+			Exit Sub
+		End If
+
+		' This is set before the lookups, so the Me.Close at the end of this handler always
 		' takes the locking path in FormClosing, even if the lookups below fail.
 		iClosingState = 1
 
 		Dim iLenChtNum As Integer
-		iLenChtNum = Len(Trim(dgvCheck.SelectedRows(0).Cells(0).Value))
+		iLenChtNum = Len(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value))
 
 		Dim strChtNum As String
 		strChtNum = ""
@@ -89,7 +94,7 @@ Public Class frmCheckPhn
 			strChtNum = strChtNum + " "
 		Next
 
-		Dim sql As String = "select PbsChtNum, PbsPatNam, PbsResNum, PbsDtlAdr, PbsCelPhn from PbsInf where PbsChtNum = '" & strChtNum + Replace(Trim(dgvCheck.SelectedRows(0).Cells(0).Value), "'", "''") & "' order by PbsResNum DESC"
+		Dim sql As String = "select PbsChtNum, PbsPatNam, PbsResNum, PbsDtlAdr, PbsCelPhn from PbsInf where PbsChtNum = '" & strChtNum + Replace(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value), "'", "''") & "' order by PbsResNum DESC"
 		Dim db As New CDB(GetConnectionString2())
 		Dim ds As DataTable
 		ds = db.GetDataTable(sql)
@@ -101,19 +106,23 @@ Public Class frmCheckPhn
 			' "900101-1234567".
 			frmMain.txtResNum.Text = Mid(ds.Rows(0)("PbsResNum"), 1, 6) + "-" + Mid(ds.Rows(0)("PbsResNum"), 7, 7)
 			frmMain.txtHphNum.Text = ds.Rows(0)("PbsCelPhn")
-			frmMain.txtAddr.Text = ds.Rows(0)("PbsDtlAdr")
+			frmMain.txtAddr.Text = ds.Rows(0)("PbsDtlAdr") & ""
 
-			' The seventh character decides gender: 1, 3 or 7 gives M, 2, 4 or 8 gives F, and
-			' anything else gives "?".
+			' The seventh character decides gender: 1, 3, 5 or 7 gives M, 2, 4, 6 or 8 gives F,
+			' and anything else gives "?".
 			If Mid(ds.Rows(0)("PbsResNum"), 7, 1) = "1" Then
 				frmMain.txtGender.Text = "M"
 			ElseIf Mid(ds.Rows(0)("PbsResNum"), 7, 1) = "3" Then
+				frmMain.txtGender.Text = "M"
+			ElseIf Mid(ds.Rows(0)("PbsResNum"), 7, 1) = "5" Then
 				frmMain.txtGender.Text = "M"
 			ElseIf Mid(ds.Rows(0)("PbsResNum"), 7, 1) = "7" Then
 				frmMain.txtGender.Text = "M"
 			ElseIf Mid(ds.Rows(0)("PbsResNum"), 7, 1) = "2" Then
 				frmMain.txtGender.Text = "F"
 			ElseIf Mid(ds.Rows(0)("PbsResNum"), 7, 1) = "4" Then
+				frmMain.txtGender.Text = "F"
+			ElseIf Mid(ds.Rows(0)("PbsResNum"), 7, 1) = "6" Then
 				frmMain.txtGender.Text = "F"
 			ElseIf Mid(ds.Rows(0)("PbsResNum"), 7, 1) = "8" Then
 				frmMain.txtGender.Text = "F"
@@ -356,8 +365,8 @@ Public Class frmCheckPhn
         frmMain.chbSOB.Enabled = True
         frmMain.chbTExam.Enabled = True
         frmMain.chbEpl.Enabled = True
-        ' dtpFirst is disabled when no first-stage box is checked. Otherwise its enabled state is
-        ' left unchanged.
+        ' dtpFirst is enabled, then disabled again when no first-stage box is checked.
+        frmMain.dtpFirst.Enabled = True
         If (frmMain.chbCXR.Checked = False) And (frmMain.chbMAMMO.Checked = False) And (frmMain.chbPAP.Checked = False) And (frmMain.chbSOB.Checked = False) And (frmMain.chbTExam.Checked = False) And (frmMain.chbEpl.Checked = False) Then
             frmMain.dtpFirst.Enabled = False
         End If

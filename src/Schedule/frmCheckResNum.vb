@@ -9,8 +9,6 @@ Public Class frmCheckResNum
     Private Sub frmCheckResNum_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         iClosingState = 0 ' 1이면 CellDoubleClick 된것임
 
-        ' SelectedRows in the double-click handler holds the clicked row only while whole-row
-        ' selection is on.
         dgvCheck.SelectionMode = DataGridViewSelectionMode.FullRowSelect '행의 모든열 선택
 
         ' The search below reads frmMain.txtResNum directly, not this copy.
@@ -80,44 +78,53 @@ Public Class frmCheckResNum
         Dim idx, SchNum As Integer
         Dim VacNum As String = ""
 
+        ' A double-click on the header picks nobody.
+        If e.RowIndex < 0 Then
+            Exit Sub
+        End If
+
         iClosingState = 1
 
         ' Pads the chart number with leading spaces to 14 characters, so the equality below
         ' matches only values stored in that padded form. For example, "12345" (5 characters) gets
         ' 9 spaces in front. At 14 or more characters the loop runs zero times and no padding is
         ' added.
-        idx = Len(Trim(dgvCheck.SelectedRows(0).Cells(0).Value))
+        idx = Len(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value))
         For i As Integer = 1 To (14 - idx)
             VacNum = VacNum & " "
         Next
         Dim strquery As String
         Dim GetNamDB As CDB
         Dim xdtb As DataTable
-        strquery = "select PbsChtNum, PbsPatNam, PbsResNum, PbsDtlAdr, PbsCelPhn from PbsInf where PbsChtNum = '" + VacNum + Replace(Trim(dgvCheck.SelectedRows(0).Cells(0).Value), "'", "''") + "'" + " order by PbsResNum DESC"
+        strquery = "select PbsChtNum, PbsPatNam, PbsResNum, PbsDtlAdr, PbsCelPhn from PbsInf where PbsChtNum = '" + VacNum + Replace(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value), "'", "''") + "'" + " order by PbsResNum DESC"
         GetNamDB = New CDB(GetConnectionString2)
         xdtb = GetNamDB.GetDataTable(strquery)
 
-        ' If the patient row is missing or a field is DBNull, the message shows and the name is
-        ' blanked. Fields set before the failure keep their values.
+        ' If the patient row is missing or a field other than phone and address is DBNull, the
+        ' message shows and the name is blanked. Fields set before the failure keep their values.
         Try
             frmMain.txtChtNum.Text = xdtb.Rows(0)("PbsChtNum")
             frmMain.txtName.Text = xdtb.Rows(0)("PbsPatNam")
             ' Shows the 13-digit number as 6 digits, "-", then 7 digits, e.g. "9001011234567"
             ' becomes "900101-1234567".
             frmMain.txtResNum.Text = Mid(xdtb.Rows(0)("PbsResNum"), 1, 6) + "-" + Mid(xdtb.Rows(0)("PbsResNum"), 7, 7)
-            frmMain.txtHphNum.Text = xdtb.Rows(0)("PbsCelPhn")
-            frmMain.txtAddr.Text = xdtb.Rows(0)("PbsDtlAdr")
-            ' The 7th digit sets gender: 1, 3 or 7 gives M; 2, 4 or 8 gives F; anything else gives
-            ' "?".
+            frmMain.txtHphNum.Text = xdtb.Rows(0)("PbsCelPhn") & ""
+            frmMain.txtAddr.Text = xdtb.Rows(0)("PbsDtlAdr") & ""
+            ' The 7th digit sets gender: 1, 3, 5 or 7 gives M; 2, 4, 6 or 8 gives F; anything else
+            ' gives "?".
             If Mid(xdtb.Rows(0)("PbsResNum"), 7, 1) = "1" Then
                 frmMain.txtGender.Text = "M"
             ElseIf Mid(xdtb.Rows(0)("PbsResNum"), 7, 1) = "3" Then
+                frmMain.txtGender.Text = "M"
+            ElseIf Mid(xdtb.Rows(0)("PbsResNum"), 7, 1) = "5" Then
                 frmMain.txtGender.Text = "M"
             ElseIf Mid(xdtb.Rows(0)("PbsResNum"), 7, 1) = "7" Then
                 frmMain.txtGender.Text = "M"
             ElseIf Mid(xdtb.Rows(0)("PbsResNum"), 7, 1) = "2" Then
                 frmMain.txtGender.Text = "F"
             ElseIf Mid(xdtb.Rows(0)("PbsResNum"), 7, 1) = "4" Then
+                frmMain.txtGender.Text = "F"
+            ElseIf Mid(xdtb.Rows(0)("PbsResNum"), 7, 1) = "6" Then
                 frmMain.txtGender.Text = "F"
             ElseIf Mid(xdtb.Rows(0)("PbsResNum"), 7, 1) = "8" Then
                 frmMain.txtGender.Text = "F"
@@ -385,6 +392,7 @@ Public Class frmCheckResNum
         frmMain.chbSOB.Enabled = True
         frmMain.chbTExam.Enabled = True
         frmMain.chbEpl.Enabled = True
+        frmMain.dtpFirst.Enabled = True
         If frmMain.chbCXR.Checked = False And frmMain.chbMAMMO.Checked = False And frmMain.chbPAP.Checked = False _
             And frmMain.chbSOB.Checked = False And frmMain.chbTExam.Checked = False And frmMain.chbEpl.Checked = False Then
             frmMain.dtpFirst.Enabled = False

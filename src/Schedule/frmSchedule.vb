@@ -20,18 +20,20 @@ Public Class frmSchedule
                   & "(ChtNum = '" & Replace(Trim(frmMain.txtChtNum.Text), "'", "''") & "') and (" _
                   & "(GastroDate >= Convert(varchar(10),Getdate(),23) and GastroYN <> 3) or " _
                   & "(ColonoDate >= Convert(varchar(10),Getdate(),23) and ColonoYN <> 3) or " _
-                  & "(SonoDate >= Convert(varchar(10),Getdate(),23) and (SonoCarotid = 'true' or SonoThyroid = 'true' or SonoEcho = 'true' or SonoBreast = 'true' or SonoAbd = 'true' or SonoPubic = 'true' or SonoPros = 'true' or SonoEtc = 'true')) or " _
-                  & "(FirstDate >= Convert(varchar(10),Getdate(),23) and (FirstCXR = 'true' or FirstMAMMO = 'true' or FirstPAP = 'true' or FirstSOB = 'true')))" _
+                  & "(SonoDate >= Convert(varchar(10),Getdate(),23) and (SonoCarotid = 'true' or SonoThyroid = 'true' or SonoEcho = 'true' or SonoBreast = 'true' or SonoAbd = 'true' or SonoPubic = 'true' or SonoPros = 'true' or SonoLiver = 'true' or SonoEtc = 'true')) or " _
+                  & "(FirstDate >= Convert(varchar(10),Getdate(),23) and (FirstCXR = 'true' or FirstMAMMO = 'true' or FirstPAP = 'true' or FirstSOB = 'true' or FirstTExam = 'true' or FirstEpl = 'true')))" _
                   & " order by SchNum DESC"
 
         ' The grid builds its columns from select *, so renaming table columns changes what staff
         ' see.
-        dt = con.GetDataTable(sql)
+        Try
+            dt = con.GetDataTable(sql)
 
-        ' DataTable을 Grid View에 연결
-        dgvMultiSchedule.DataSource = dt
-
-        MsgBox("관리자에게 연락이 필요합니다.")
+            ' DataTable을 Grid View에 연결
+            dgvMultiSchedule.DataSource = dt
+        Catch
+            MsgBox("관리자에게 연락이 필요합니다.")
+        End Try
     End Sub
 
     Private Sub btnOther_Click(sender As Object, e As EventArgs) Handles btnOther.Click
@@ -166,11 +168,11 @@ Public Class frmSchedule
 #End Region
 
     Private Sub dgvMultiSchedule_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvMultiSchedule.CellDoubleClick
-        If dgvMultiSchedule.SelectedRows.Count = 0 OrElse dgvMultiSchedule.SelectedRows(0).IsNewRow Then
+        If e.RowIndex < 0 OrElse dgvMultiSchedule.Rows(e.RowIndex).IsNewRow Then
             Exit Sub
         End If
         ' 선택한 예약(SchNum) 불러오기 : 환자 정보는 잠그고, 빈 화면에서 예약된 검사만 채운다
-        Dim dr As DataRow = CType(dgvMultiSchedule.SelectedRows(0).DataBoundItem, DataRowView).Row
+        Dim dr As DataRow = CType(dgvMultiSchedule.Rows(e.RowIndex).DataBoundItem, DataRowView).Row
         PreInputPatInfo()
         PreInputScheduleBox()
         frmMain.lblHidden.Text = dr("SchNum")

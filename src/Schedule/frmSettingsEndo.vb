@@ -4,14 +4,14 @@ Namespace Schedule
 Public Class frmSettingsEndo
     ''' <summary>
     ''' The update runs first and the settings are then reread. The reread happens even if the
-    ''' update was rolled back. The select reads every row of tblsettings, so with several rows the
-    ''' last one read wins. The form closes in Finally even if reading fails.
+    ''' update was rolled back. The select reads the same 초기값 row that the update writes. The
+    ''' form closes in Finally even if reading fails.
     ''' </summary>
     Private Sub btnSetting_Click(sender As Object, e As EventArgs) Handles btnSetting.Click
         Dim queryString As String = "update tblsettings set setgastro = @setgastro, setcolono = @setcolono where setname = '초기값'"
         CreateCommand(queryString, GetConnectionString())
 
-        Dim selectSQL As String = "select * from tblsettings"
+        Dim selectSQL As String = "select * from tblsettings where setname = '초기값'"
 
         ' 세팅값 가져오기
         Using connection As New SqlConnection(GetConnectionString)
@@ -83,6 +83,7 @@ Public Class frmSettingsEndo
             End While
         Finally
             dr.Close()
+            connection.Close()
         End Try
     End Sub
 End Class

@@ -74,7 +74,10 @@ Public Class BookingTests
     ' 사용자의 더블클릭 : 포인터를 칸 위에 두고 누름·뗌·더블클릭·뗌 메시지를 그리드에 보낸다
     Private Shared Sub UserDoubleClick(g As DataGridView, row As Integer)
         Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(0, row, False)
-        Dim p As New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)
+        UserDoubleClick(g, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+    End Sub
+
+    Private Shared Sub UserDoubleClick(g As DataGridView, p As Drawing.Point)
         Cursor.Position = g.PointToScreen(p)
         Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
         For Each msg As Integer In {&H201, &H202, &H203, &H202}
@@ -90,6 +93,14 @@ Public Class BookingTests
     Private Shared Function IsOpen(Of T As Form)() As Boolean
         Return Application.OpenForms.OfType(Of T)().Any()
     End Function
+
+    ' 시험 자료를 DB에 직접 넣는다
+    Private Shared Sub Exec(connectionString As String, sql As String)
+        Using con As New SqlClient.SqlConnection(connectionString)
+            con.Open()
+            Call New SqlClient.SqlCommand(sql, con).ExecuteNonQuery()
+        End Using
+    End Sub
 
     <Test>
     Public Sub NameSearchFilteredByResNumLoadsTheBooking()
@@ -151,14 +162,47 @@ Public Class BookingTests
     End Sub
 
     <Test>
+    Public Sub ADoubleClickOnAnEmptyResNumListPicksNobody()
+        frmMain.txtResNum.Text = "9999"
+        PressEnter(frmMain.txtResNum)
+        Dim g As DataGridView = frmCheckResNum.dgvCheck
+        Assert.AreEqual(0, RowCount(g))
+        ' 머리글 바로 아래, 첫 행이 놓일 자리
+        UserDoubleClick(g, New Drawing.Point(g.Width \ 2, g.ColumnHeadersHeight + g.RowTemplate.Height \ 2))
+
+        Assert.IsTrue(IsOpen(Of frmCheckResNum)())
+        Assert.AreEqual(0, RowCount(g))
+        Assert.AreEqual("", frmMain.txtChtNum.Text)
+        Assert.IsEmpty(messages)
+    End Sub
+
+    <Test>
+    Public Sub APatientWithoutPhoneOrAddressIsPicked()
+        ' 외국인 등록번호(뒷자리 첫 숫자 5), 주소·핸드폰번호 없음
+        Exec(My.Settings.ConnectionString2, "insert into PbsInf (PbsChtNum, PbsPatNam, PbsResNum) values ('         10005', N'왕웨이', '8805055123456')")
+        frmMain.txtResNum.Text = "880505"
+        PressEnter(frmMain.txtResNum)
+        DoubleClickRow(frmCheckResNum.dgvCheck, 0)
+
+        Assert.That(messages, Has.None.Contains("성명을 확인해주세요."))
+        Assert.AreEqual("왕웨이", frmMain.txtName.Text)
+        Assert.AreEqual("", frmMain.txtHphNum.Text)
+        Assert.AreEqual("", frmMain.txtAddr.Text)
+        Assert.AreEqual("M", frmMain.txtGender.Text)
+        Assert.AreEqual(CStr(Date.Today.Year - 1988), frmMain.txtAge.Text)
+    End Sub
+
+    <Test>
     Public Sub SeveralBookingsOpenTheListAndADoubleClickLoadsOne()
         frmMain.txtName.Text = "박지훈"
         PressEnter(frmMain.txtName)
         DoubleClickRow(frmCheck.dgvCheck, 0)
 
         Assert.IsTrue(IsOpen(Of frmSchedule)())
+        ' 간 초음파만 예약된 5번도 목록에 든다
         Assert.AreEqual(3, RowCount(frmSchedule.dgvMultiSchedule))
         Assert.AreEqual("", frmMain.lblHidden.Text)
+        Assert.That(messages, Has.None.Contains("관리자에게 연락이 필요합니다."))
         ' 새 행(*)의 더블클릭은 두 번 해도 아무것도 하지 않는다 : 목록에 빈 행이 생기지 않는다
         Dim g As DataGridView = frmSchedule.dgvMultiSchedule
         UserDoubleClick(g, g.NewRowIndex)
@@ -222,6 +266,20 @@ Public Class BookingTests
         Application.DoEvents()
         Assert.AreEqual("12", frmSettingsEndo.txtGastro.Text)
         Assert.AreEqual("7", frmSettingsEndo.txtColono.Text)
+    End Sub
+
+    <Test>
+    Public Sub SettingsAreReadBackFromTheRowTheyWereSavedTo()
+        Exec(My.Settings.ConnectionString, "insert into tblSettings (setName, setGastro, setColono) values (N'예비', 1, 1)")
+        frmMain.btnSettings.PerformClick()
+        Application.DoEvents()
+        frmSettingsEndo.txtGastro.Text = "9"
+        frmSettingsEndo.txtColono.Text = "4"
+        frmSettingsEndo.btnSetting.PerformClick()
+        Application.DoEvents()
+
+        Assert.AreEqual(9, My.Settings.iSetGastro)
+        Assert.AreEqual(4, My.Settings.iSetColono)
     End Sub
 
     <Test>
