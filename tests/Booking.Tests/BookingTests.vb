@@ -249,6 +249,8 @@ Public Class BookingTests
 
     <Test>
     Public Sub SettingsAreSavedAndReloaded()
+        ' 다른 설정 행이 있어도 저장한 초기값 행을 다시 읽는다
+        Exec(My.Settings.ConnectionString, "insert into tblSettings (setName, setGastro, setColono) values (N'예비', 1, 1)")
         frmMain.btnSettings.PerformClick()
         Application.DoEvents()
         frmSettingsEndo.txtGastro.Text = "12"
@@ -266,20 +268,6 @@ Public Class BookingTests
         Application.DoEvents()
         Assert.AreEqual("12", frmSettingsEndo.txtGastro.Text)
         Assert.AreEqual("7", frmSettingsEndo.txtColono.Text)
-    End Sub
-
-    <Test>
-    Public Sub SettingsAreReadBackFromTheRowTheyWereSavedTo()
-        Exec(My.Settings.ConnectionString, "insert into tblSettings (setName, setGastro, setColono) values (N'예비', 1, 1)")
-        frmMain.btnSettings.PerformClick()
-        Application.DoEvents()
-        frmSettingsEndo.txtGastro.Text = "9"
-        frmSettingsEndo.txtColono.Text = "4"
-        frmSettingsEndo.btnSetting.PerformClick()
-        Application.DoEvents()
-
-        Assert.AreEqual(9, My.Settings.iSetGastro)
-        Assert.AreEqual(4, My.Settings.iSetColono)
     End Sub
 
     <Test>
