@@ -117,26 +117,6 @@ namespace Schedule.Tests
 			t.Start();
 			return t;
 		}
-		/// <summary>次々に出るメッセージボックスへ、出た順に answers を返す。</summary>
-		static void Answer(params DialogResult[] answers)
-		{
-			int n = 0;
-			Form last = null;
-			System.Windows.Forms.Timer t = new System.Windows.Forms.Timer();
-			t.Interval = 100;
-			t.Tick += delegate
-			{
-				foreach (Form f in Application.OpenForms)
-				{
-					if (f.GetType().Name != "MessageBoxForm" || !f.Visible || f == last) continue;
-					last = f;
-					f.DialogResult = answers[n++];
-					if (n == answers.Length) { t.Stop(); t.Dispose(); }
-					return;
-				}
-			};
-			t.Start();
-		}
 		static SystemPrm8 ReadSp() { return (SystemPrm8)new c_Bfs(Env.SysPr).Read(); }
 
 		fmSchedule StartProgram(string arg)
@@ -330,7 +310,12 @@ namespace Schedule.Tests
 			Call(k, "lbl_AddUnit_MouseDown", Get(k, "lbl_AddUnit"), Click(MouseButtons.Left));
 			AddChild(k, 0);
 			Set(k, "cf", 0);
-			Answer(DialogResult.OK, DialogResult.Cancel);	// 子工程を削除：OK、工程を削除：キャンセル
+			// 子工程を削除：OK、工程を削除：キャンセル
+			WhenShown("MessageBoxForm", delegate(Form f)
+			{
+				f.DialogResult = DialogResult.OK;
+				WhenShown("MessageBoxForm", delegate(Form g) { g.DialogResult = DialogResult.Cancel; });
+			});
 			Call(k, "smI4_Click", null, EventArgs.Empty);
 			Assert.AreEqual(2, Pr(k).arParameter.Length);
 			Assert.IsNotNull(Pr(k).arParameter[0].arParameter, "子工程は残る");
@@ -344,7 +329,7 @@ namespace Schedule.Tests
 			Parameter bar = Pr(k).arParameter[0];
 			bar.arParameter = new Parameter[] {
 				new Parameter(0, bar.StartDay, bar.StartDay, ""), new Parameter(1, bar.StartDay, bar.StartDay, "") };
-			Answer(DialogResult.OK);
+			WhenShown("MessageBoxForm", delegate(Form f) { f.DialogResult = DialogResult.OK; });
 			Call(k, "lbl_EndDay_MouseDown", Get(k, "lbl_EndDay"), Click(MouseButtons.Left));
 			MonthCalendar mc = (MonthCalendar)Get(k, "Mc");
 			mc.SetDate(End.AddDays(-3));

@@ -102,12 +102,16 @@ namespace Shift.Tests
                 Ui.OnDialog<F_SHIFT_EDIT>(f =>
                 {
                     Ui.Get<TextEdit>(f, "txt_SHIFT_NAME").Text = name;
-                    Ui.Get<ComboBoxEdit>(f, "cbe_CITY").SelectedIndex = 1;
+                    Ui.Get<ComboBoxEdit>(f, "cbe_CITY").Text = "广州"; // 不在列表里的地区被拒绝
                     Ui.Get<TimeEdit>(f, "te_BEGIN_TIME").Time = DateTime.Today.AddHours(8);
                     Ui.Get<TimeEdit>(f, "te_END_TIME").Time = DateTime.Today.AddHours(16.5);
                     Ui.Invoke(f, "btn_ok_Click");
+                    Assert.AreEqual(0, SCHEDULE_LOGIC.GetShiftList(new Hashtable { { "SHIFT_NAME", name } }).Tables[0].Rows.Count);
+                    Ui.Get<ComboBoxEdit>(f, "cbe_CITY").SelectedIndex = 1;
+                    Ui.Invoke(f, "btn_ok_Click");
                 });
                 Ui.Click(page, "bbi_Add_ItemClick");
+                CollectionAssert.Contains(Ui.Messages, "请选择地区！");
                 GridView grid = Ui.Get<GridView>(page, "grdHeader");
                 int row = Row(grid, "SHIFT_NAME", name);
                 Assert.That(row, Is.GreaterThanOrEqualTo(0), string.Join(",", Ui.Messages));
@@ -343,28 +347,6 @@ namespace Shift.Tests
             Assert.AreEqual("Y", model.APPR_STUS);
             Assert.AreEqual("Y", model.ADJU_WS_STUS);
             Assert.AreEqual(LiNa, model.ADJU_EMP_GUID);
-        }
-
-        [Test]
-        public void ShiftWithRegionNotInTheListIsRefused()
-        {
-            U_SHIFT page = SignIn(new U_SHIFT(), ZhangWei, "张伟", "E001");
-            using (Ui.Host(page))
-            {
-                string name = "夜班" + Unique();
-                Ui.OnDialog<F_SHIFT_EDIT>(f =>
-                {
-                    Ui.Get<TextEdit>(f, "txt_SHIFT_NAME").Text = name;
-                    Ui.Get<ComboBoxEdit>(f, "cbe_CITY").Text = "广州";
-                    Ui.Get<TimeEdit>(f, "te_BEGIN_TIME").Time = DateTime.Today.AddHours(8);
-                    Ui.Get<TimeEdit>(f, "te_END_TIME").Time = DateTime.Today.AddHours(16);
-                    Ui.Invoke(f, "btn_ok_Click");
-                    f.Close();
-                });
-                Ui.Click(page, "bbi_Add_ItemClick");
-                CollectionAssert.Contains(Ui.Messages, "请选择地区！");
-                Assert.AreEqual(0, SCHEDULE_LOGIC.GetShiftList(new Hashtable { { "SHIFT_NAME", name } }).Tables[0].Rows.Count);
-            }
         }
 
         [Test]
