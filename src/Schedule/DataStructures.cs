@@ -130,7 +130,6 @@ namespace Schedule
 		/// 印刷ボタンの印刷
 		/// </summary>
 		private void printDocument1_PrintPage(object sender, System.Drawing.Printing.PrintPageEventArgs e)
-	
 		{
 			try
 			{

@@ -106,11 +106,11 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		// Only the top-level window, the sole MDI child, can change dates and save. Sub-schedule
 		// windows share the parent's Parameter tree.
 		if(fmSchedule.MdiChildren.Length==1) {
-				lblBar.BackColor =
+			lblBar.BackColor =
 				lbl_to.BackColor = Color.Cornsilk;
-				lbl_Save.Visible = true;
-				tp.SetToolTip(this.lbl_StartDay,"開始日を変更します");
-				tp.SetToolTip(this.lbl_EndDay,"終了日を変更します");
+			lbl_Save.Visible = true;
+			tp.SetToolTip(this.lbl_StartDay,"開始日を変更します");
+			tp.SetToolTip(this.lbl_EndDay,"終了日を変更します");
 		}
 		c_Bfs cs = new c_Bfs(Application.StartupPath + "\\SystemPr");
 		sp = (SystemPrm8)cs.Read();
@@ -884,51 +884,51 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			f = -1;// clickIndex を使用するため、f はリセット
 		}
 	}
-  private void UnitBox_MouseMove(object sender, System.Windows.Forms.MouseEventArgs e)
-  {
-    if( f < 0 ) return;
-    if( MouseMode == "move" ) {
-      UnitBox[f].Left += (e.X - clickX);
-      UnitBox[f].Top  += (e.Y - clickY);
-    }
-    else if( MouseMode == "stretch" ) {
-      UnitBox[f].Width = clickX + (e.X - clickX);
-      clickX = e.X;
-    }
-  }
-  private void UnitBox_MouseUp(object sender, System.Windows.Forms.MouseEventArgs e)
-  {
-    if(f == -1) return;
-    UnitBox[f].Cursor = System.Windows.Forms.Cursors.Default;
-    // A bar that is not linked, when dropped onto another bar, becomes its follower, and the
-    // follower index is stored both on the control and in the data.
-    if((MouseMode == "move")&&(UnitBox[f].FollowUp == -1)) {
-      int cf = hasCovered(f);
-      UnitBox[f].FollowUp = pr.arParameter[f].FollowUp = cf;
-    }
-    // A linked bar always snaps to start at its parent's right edge, whatever the drag offset was.
-    if(UnitBox[f].FollowUp != -1) {
-      UnitBox[f].Left = UnitBox[UnitBox[f].FollowUp].Left +
-                        UnitBox[UnitBox[f].FollowUp].Width;
-    }
-    // The neighbours are pushed aside and the followers moved only when the adjust step accepted
-    // the new position or length. A refused shortening restores the width and leaves the rows as
-    // they are.
-    if(UnitBoxLocationAdjust(f)){
-      IsoBarCheck(f);
-      FollowMe(f);
-    }
-    f     = -1;
-    MouseMode  = "";
-    DrawRag = 0;
-    tm_DrawLine.Start();
-  }
-  private void UnitBox_TextChanged(object sender, System.EventArgs e) {
-    int f = System.Convert.ToInt32( ((TextBoxU)sender).Name );
-    // With titles shown, the bar text is kept empty and the title box owns the text.
-    if(pr.ShowTitle) UnitBox[f].Text = "";
-    else             pr.arParameter[f].Text = UnitBox[f].Text;
-  }
+	private void UnitBox_MouseMove(object sender, System.Windows.Forms.MouseEventArgs e)
+	{
+		if( f < 0 ) return;
+		if( MouseMode == "move" ) {
+			UnitBox[f].Left += (e.X - clickX);
+			UnitBox[f].Top  += (e.Y - clickY);
+		}
+		else if( MouseMode == "stretch" ) {
+			UnitBox[f].Width = clickX + (e.X - clickX);
+			clickX = e.X;
+		}
+	}
+	private void UnitBox_MouseUp(object sender, System.Windows.Forms.MouseEventArgs e)
+	{
+		if(f == -1) return;
+		UnitBox[f].Cursor = System.Windows.Forms.Cursors.Default;
+		// A bar that is not linked, when dropped onto another bar, becomes its follower, and the
+		// follower index is stored both on the control and in the data.
+		if((MouseMode == "move")&&(UnitBox[f].FollowUp == -1)) {
+			int cf = hasCovered(f);
+			UnitBox[f].FollowUp = pr.arParameter[f].FollowUp = cf;
+		}
+		// A linked bar always snaps to start at its parent's right edge, whatever the drag offset was.
+		if(UnitBox[f].FollowUp != -1) {
+			UnitBox[f].Left = UnitBox[UnitBox[f].FollowUp].Left +
+				UnitBox[UnitBox[f].FollowUp].Width;
+		}
+		// The neighbours are pushed aside and the followers moved only when the adjust step accepted
+		// the new position or length. A refused shortening restores the width and leaves the rows as
+		// they are.
+		if(UnitBoxLocationAdjust(f)){
+			IsoBarCheck(f);
+			FollowMe(f);
+		}
+		f     = -1;
+		MouseMode  = "";
+		DrawRag = 0;
+		tm_DrawLine.Start();
+	}
+	private void UnitBox_TextChanged(object sender, System.EventArgs e) {
+		int f = System.Convert.ToInt32( ((TextBoxU)sender).Name );
+		// With titles shown, the bar text is kept empty and the title box owns the text.
+		if(pr.ShowTitle) UnitBox[f].Text = "";
+		else             pr.arParameter[f].Text = UnitBox[f].Text;
+	}
 	private void lblBar_DoubleClick(object sender, System.EventArgs e) {
 		if(this.fmSchedule.MdiChildren.Length==1)	{
 			string it =Microsoft.VisualBasic.Interaction.InputBox("タイトルを入力して下さい", "タイトル変更",pr.Text,
@@ -1619,11 +1619,11 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		if(l < x &&x < l+w  && t < y && y < t+h) return true;
 		else return false;
 	}
-    /// <summary>
-    /// Each bar within 3 px of row i's top is pushed one row in the Vektor direction, and that
-    /// recurses, so a whole run of bars in one column shifts along.
-    /// </summary>
-    private void IsoBarCheck(int i) {
+	/// <summary>
+	/// Each bar within 3 px of row i's top is pushed one row in the Vektor direction, and that
+	/// recurses, so a whole run of bars in one column shifts along.
+	/// </summary>
+	private void IsoBarCheck(int i) {
 		for(int j=0 ; j<UnitBox.Length ; j++) {
 			if(j != i && System.Math.Abs(UnitBox[j].Top - UnitBox[i].Top) < 3 ) {
 				Moveaside(j);
