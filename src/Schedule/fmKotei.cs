@@ -903,8 +903,8 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		// A bar that is not linked, when dropped onto another bar, becomes its follower, and the
 		// follower index is stored both on the control and in the data.
 		if((MouseMode == "move")&&(UnitBox[f].FollowUp == -1)) {
-			int cf = hasCovered(f);
-			UnitBox[f].FollowUp = pr.arParameter[f].FollowUp = cf;
+			int covered = hasCovered(f);
+			UnitBox[f].FollowUp = pr.arParameter[f].FollowUp = covered;
 		}
 		// A linked bar always snaps to start at its parent's right edge, whatever the drag offset was.
 		if(UnitBox[f].FollowUp != -1) {
