@@ -345,7 +345,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		// 
 		this.smI5.Index = 2;
 		this.smI5.Text = "フォント";
-		this.smI5.Click += new System.EventHandler(this.smI2_Click);
+		this.smI5.Click += new System.EventHandler(this.smI5_Click);
 		// 
 		// smI7
 		// 
@@ -382,43 +382,43 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			this.smI9_4,
 			this.smI9_5});
 		this.smI9.Text = "子工程線幅";
-		this.smI9.Popup += new System.EventHandler(this.smI9_Click);
+		this.smI9.Popup += new System.EventHandler(this.smI9_Popup);
 		// 
 		// smI9_0
 		// 
 		this.smI9_0.Index = 0;
 		this.smI9_0.Text = "0";
-		this.smI9_0.Click += new System.EventHandler(this.ShowSubSheduleLineWidthClick);
+		this.smI9_0.Click += new System.EventHandler(this.SubScheduleLineWidth_Click);
 		// 
 		// smI9_1
 		// 
 		this.smI9_1.Index = 1;
 		this.smI9_1.Text = "1";
-		this.smI9_1.Click += new System.EventHandler(this.ShowSubSheduleLineWidthClick);
+		this.smI9_1.Click += new System.EventHandler(this.SubScheduleLineWidth_Click);
 		// 
 		// smI9_2
 		// 
 		this.smI9_2.Index = 2;
 		this.smI9_2.Text = "2";
-		this.smI9_2.Click += new System.EventHandler(this.ShowSubSheduleLineWidthClick);
+		this.smI9_2.Click += new System.EventHandler(this.SubScheduleLineWidth_Click);
 		// 
 		// smI9_3
 		// 
 		this.smI9_3.Index = 3;
 		this.smI9_3.Text = "3";
-		this.smI9_3.Click += new System.EventHandler(this.ShowSubSheduleLineWidthClick);
+		this.smI9_3.Click += new System.EventHandler(this.SubScheduleLineWidth_Click);
 		// 
 		// smI9_4
 		// 
 		this.smI9_4.Index = 4;
 		this.smI9_4.Text = "4";
-		this.smI9_4.Click += new System.EventHandler(this.ShowSubSheduleLineWidthClick);
+		this.smI9_4.Click += new System.EventHandler(this.SubScheduleLineWidth_Click);
 		// 
 		// smI9_5
 		// 
 		this.smI9_5.Index = 5;
 		this.smI9_5.Text = "5";
-		this.smI9_5.Click += new System.EventHandler(this.ShowSubSheduleLineWidthClick);
+		this.smI9_5.Click += new System.EventHandler(this.SubScheduleLineWidth_Click);
 		// 
 		// smI8
 		// 
@@ -721,7 +721,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		cf = -1;
 		DrawSubScheduleLine();
 	}
-	private void smI2_Click(object sender,System.EventArgs e) {
+	private void smI5_Click(object sender,System.EventArgs e) {
 		if(cf < 0) return;
 		fontDialog1.Font = pr.arParameter[cf].pFont;
 		if(fontDialog1.ShowDialog() != DialogResult.Cancel) {
@@ -796,7 +796,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		DrawRag = 0;
 		DrawLine();
 	}
-	private void ShowSubSheduleLineWidthClick(object sender,System.EventArgs e) {
+	private void SubScheduleLineWidth_Click(object sender,System.EventArgs e) {
 		UnitBox[cf].ChildLineWidth = pr.arParameter[cf].cWidth = System.Convert.ToInt32(((MenuItem)sender).Text);
 		DrawSubScheduleLine();
 	}
@@ -2310,7 +2310,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		}
 		return true;
 	}
-	private void smI9_Click(object sender, System.EventArgs e) {
+	private void smI9_Popup(object sender, System.EventArgs e) {
 		smI9_0.Checked   = false;
 		smI9_1.Checked   = false;
 		smI9_2.Checked   = false;
