@@ -2209,8 +2209,8 @@ public partial class fmKotei : System.Windows.Forms.Form {
 	/// days default from the weekday: 1 for Saturday, 2 for Sunday, 0 otherwise.
 	/// </summary>
 	private void ChangeHoliday(DateTime sd , DateTime ed) {
-		int[] NewArray = new int[pr.Holiday.Length];
-		Array.Copy(pr.Holiday,NewArray,pr.Holiday.Length);
+		int[] OldHoliday = new int[pr.Holiday.Length];
+		Array.Copy(pr.Holiday,OldHoliday,pr.Holiday.Length);
 		Days = (pr.EndDay - pr.StartDay).Days + 1;
 		pr.Holiday = new int[Days];
 		int span;
@@ -2225,19 +2225,19 @@ public partial class fmKotei : System.Windows.Forms.Form {
 					else                                               pr.Holiday[i]=0;
 					start= start.AddDays(1);
 				}
-				Array.Copy(NewArray,0,pr.Holiday,span,NewArray.Length);
+				Array.Copy(OldHoliday,0,pr.Holiday,span,OldHoliday.Length);
 			}
 			else {
-				Array.Copy(NewArray,span,pr.Holiday,0,NewArray.Length - span);
+				Array.Copy(OldHoliday,span,pr.Holiday,0,OldHoliday.Length - span);
 			}
 		}
 		if(McMode =="endday") {
 			if(pr.EndDay < ed) {
-				Array.Copy(NewArray,0,pr.Holiday,0,pr.Holiday.Length);
+				Array.Copy(OldHoliday,0,pr.Holiday,0,pr.Holiday.Length);
 			}
 			else if(ed < pr.EndDay ) {
-				Array.Copy(NewArray,0,pr.Holiday,0,NewArray.Length);
-				for(int i = NewArray.Length ; i < pr.Holiday.Length ; i++) {
+				Array.Copy(OldHoliday,0,pr.Holiday,0,OldHoliday.Length);
+				for(int i = OldHoliday.Length ; i < pr.Holiday.Length ; i++) {
 					ed = ed.AddDays(1);
 					if(ed.DayOfWeek.ToString() == "Saturday")       pr.Holiday[i]=1;
 					else if(ed.DayOfWeek.ToString() == "Sunday")    pr.Holiday[i]=2;
