@@ -695,13 +695,13 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		if(1 < this.fmSchedule.MdiChildren.Length) return;
 		Edit = true;
 		SetLabelStyleDepress((Label)sender);
-		ShowCalender("startday");
+		ShowCalendar("startday");
 	}
 	private void lbl_EndDay_MouseDown(object sender,System.Windows.Forms.MouseEventArgs e) {
 		if(1 < this.fmSchedule.MdiChildren.Length || pr.lblLines == 3) return;
 		Edit = true;
 		SetLabelStyleDepress((Label)sender);
-		ShowCalender("endday");
+		ShowCalendar("endday");
 	}
 	private void smI1_Click(object sender, System.EventArgs e) {
 		if(cf < 0) return;
@@ -1217,7 +1217,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		}
 		//挿入方法１：下位工程を同じ日付で作成する処理a
 		if(mb == MouseButtons.Left) {
-			CreateNewArParemeter(i , line);
+			CreateNewArParameter(i , line);
 			DateTime sd =pr.StartDay;
 			DateTime ed = pr.StartDay;
 			int span = (pr.EndDay - pr.StartDay).Days;
@@ -1289,7 +1289,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			// is moved to begin on pr.StartDay.
 			ShiftDaysPr (ippr,sp2);
 			ippr.Order = line;
-			CreateNewArParemeter(i , line);
+			CreateNewArParameter(i , line);
 			pr.arParameter[i] = ippr;
 		}
 		CopyHoliday(pr,pr.arParameter[i]);
@@ -1301,7 +1301,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 	/// The array grows by one slot at the end, left null for the caller to fill. Existing rows at
 	/// or below line move down one, which frees Order line.
 	/// </summary>
-	private void CreateNewArParemeter(int i ,int line) {
+	private void CreateNewArParameter(int i ,int line) {
 		Parameter[] arNp = new Parameter[i];
 		Array.Copy(pr.arParameter,arNp,i);
 		pr.arParameter = new Parameter[i+1];
@@ -2079,7 +2079,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		}
 	}
 	// ポップアップカレンダー関連処理
-	private void ShowCalender(string d) {
+	private void ShowCalendar(string d) {
 		pl = new Panel();
 		pl.Left = base.Left + RectWidth - 170;
 		pl.Top  = base.Top  + 45;
@@ -2106,7 +2106,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		Mc.ShowToday=false;
 		Mc.Left = 2;
 		Mc.Top  = 36;
-		Mc.DateSelected+=new DateRangeEventHandler(this.Mc_Dataselected);
+		Mc.DateSelected+=new DateRangeEventHandler(this.Mc_DateSelected);
 		pl.Controls.Add(Mc);
 
 		string tm = "工程の";
@@ -2127,7 +2127,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 	private void bn_Click(object sender, System.EventArgs e) {
 		pl.Visible = false;
 	}
-	private void Mc_Dataselected(object sender,	System.Windows.Forms.DateRangeEventArgs e) {
+	private void Mc_DateSelected(object sender,	System.Windows.Forms.DateRangeEventArgs e) {
 		pl.Dispose();
 		ShiftDate(Mc.SelectionStart.Date,Mc.SelectionEnd.Date);
 	}

@@ -367,7 +367,7 @@ namespace Schedule
 			if(FileDirectory==""){return;}		
 			lbl_TimeSpan.Text = FileDirectory+" の期間を設定して下さい。";
 			Mc = new MonthCalendar();
-			Mc.DateSelected += new DateRangeEventHandler(Mc_Dataselected);
+			Mc.DateSelected += new DateRangeEventHandler(Mc_DateSelected);
 			Mc.Visible=false;
 			this.Controls.Add(Mc);
 			lbl_McSelect.Text = "開始日で左ボタンを押して、そのまま終了日までドラッグ   して、ボタンを離してください。\u3000\u3000\u3000\u3000\u3000\u3000  (月数の変更→)";
@@ -485,7 +485,7 @@ namespace Schedule
 			if(6<num && num<10)Mc.CalendarDimensions = new Size(3,3);
 		}
 
-		private void Mc_Dataselected(object sender, DateRangeEventArgs e)
+		private void Mc_DateSelected(object sender, DateRangeEventArgs e)
 		{
 			pl_McComment.Visible=false;
 			pr = new Parameter(0, Mc.SelectionRange.Start.Date, Mc.SelectionRange.End.Date, FileDirectory);

@@ -136,7 +136,7 @@ namespace Schedule.Tests
 			mc.SelectionRange = new SelectionRange(s, e);
 			Set(main, "FileDirectory", name);
 			Set(main, "Mc", mc);
-			Call(main, "Mc_Dataselected", mc, new DateRangeEventArgs(s, e));
+			Call(main, "Mc_DateSelected", mc, new DateRangeEventArgs(s, e));
 			fmKotei k = (fmKotei)main.MdiChildren[0];
 			Assert.IsTrue(PumpUntil(delegate { return (bool)Get(k, "FormInit"); }));
 			Pump(300);
@@ -333,7 +333,7 @@ namespace Schedule.Tests
 			Call(k, "lbl_EndDay_MouseDown", Get(k, "lbl_EndDay"), Click(MouseButtons.Left));
 			MonthCalendar mc = (MonthCalendar)Get(k, "Mc");
 			mc.SetDate(End.AddDays(-3));
-			Call(k, "Mc_Dataselected", mc, new DateRangeEventArgs(End.AddDays(-3), End.AddDays(-3)));
+			Call(k, "Mc_DateSelected", mc, new DateRangeEventArgs(End.AddDays(-3), End.AddDays(-3)));
 			Assert.AreEqual(End.AddDays(-3), Pr(k).EndDay);
 			Assert.AreEqual(2, bar.arParameter.Length);
 		}
