@@ -865,7 +865,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			clickX = e.X;
 			clickY = e.Y;
 			// A press on the left 60 % of a bar moves it, and one further right stretches it.
-			if((e.X) < UnitBox[f].Width*0.6) {
+			if(e.X < UnitBox[f].Width*0.6) {
 				MouseMode ="move";
 				UnitBox[f].Cursor =  Cursors.SizeAll;
 			}
@@ -1211,7 +1211,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 	private void InsertUnitBox(int line , MouseButtons mb) {
 		int i = pr.arParameter.Length;
 		// With 560 px as the limit, a 20 px row caps the table at 28 existing rows.
-		if((560) < UnitHeight * i) {
+		if(560 < UnitHeight * i) {
 			MessageBox.Show("工程数の上限です。","確認",MessageBoxButtons.OK);
 			return;
 		}
@@ -1253,7 +1253,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 					}
 				}
 			}
-			if(pr.lblLines < 3 && (pr.EndDay) < ed ) ed = pr.EndDay;
+			if(pr.lblLines < 3 && pr.EndDay < ed ) ed = pr.EndDay;
 			pr.arParameter[i] = new Parameter(line,sd,ed,"");
 			pr.arParameter[i].pFont = pr.arParameter[i-1].pFont;
 		}
