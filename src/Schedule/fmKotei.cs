@@ -2021,10 +2021,10 @@ public partial class fmKotei : System.Windows.Forms.Form {
 	/// </summary>
 	private void TodayCircle() {
 		if(pr.lblLines == 3) return;
-		DateTime today = pr.StartDay;
+		DateTime dt = pr.StartDay;
 		int siz = UnitHeight;
 		for(int i=0 ; i < lday.Length ; i++) {
-			if(today == System.DateTime.Today) {
+			if(dt == System.DateTime.Today) {
 				if(BoxPitch < UnitHeight) siz = BoxPitch;
 				if(siz < 5) siz = 5;
 				Graphics g    = lday[i].CreateGraphics();
@@ -2036,7 +2036,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 				p.Dispose();
 				p2.Dispose();
 			}
-			today =today.AddDays(1);
+			dt = dt.AddDays(1);
 		}
 	}
 	/// <summary>
