@@ -1742,8 +1742,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			else if(span < ts.Days + 1) {
 				if(pr.arParameter[af].arParameter != null
 					&& 0 < pr.arParameter[af].arParameter.Length) {
-					string mes="";
-					mes = isOver(pr.arParameter[af],ed);
+					string mes = isOver(pr.arParameter[af],ed);
 					if(mes != "") {
 						DrawRag = 0;
 						DrawLine();
