@@ -881,7 +881,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			cf = f;
 			// The right-click keeps the row in cf for the context menu. f is cleared so that
 			// MouseMove and MouseUp ignore this press.
-			f = -1;// clickIndex を使用するため、f はリセット
+			f = -1;// cf を使用するため、f はリセット
 		}
 	}
 	private void UnitBox_MouseMove(object sender, System.Windows.Forms.MouseEventArgs e)
