@@ -903,7 +903,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 		// A bar that is not linked, when dropped onto another bar, becomes its follower, and the
 		// follower index is stored both on the control and in the data.
 		if((MouseMode == "move")&&(UnitBox[f].FollowUp == -1)) {
-			int covered = hasCovered(f);
+			int covered = CoveredBox(f);
 			UnitBox[f].FollowUp = pr.arParameter[f].FollowUp = covered;
 		}
 		// A linked bar always snaps to start at its parent's right edge, whatever the drag offset was.
@@ -1589,7 +1589,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 	/// when the dragged chain would then run past TableWidth. The current parent is tested with a
 	/// rectangle widened by tg, so a small drag keeps the link.
 	/// </summary>
-	private int hasCovered(int f) {
+	private int CoveredBox(int f) {
 		int tg = 5;
 		for(int j=0 ; j < UnitBox.Length ; j++) {
 			if(j != f) {
@@ -1742,7 +1742,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			else if(span < ts.Days + 1) {
 				if(pr.arParameter[af].arParameter != null
 					&& 0 < pr.arParameter[af].arParameter.Length) {
-					string mes = isOver(pr.arParameter[af],ed);
+					string mes = ChildrenEndingAfter(pr.arParameter[af],ed);
 					if(mes != "") {
 						DrawRag = 0;
 						DrawLine();
@@ -1812,7 +1812,7 @@ public partial class fmKotei : System.Windows.Forms.Form {
 			}
 		}
 	}
-	private string isOver(Parameter prm , DateTime ed){
+	private string ChildrenEndingAfter(Parameter prm , DateTime ed){
 		string st="";
 		if(prm.arParameter == null || prm.arParameter.Length == 0) return st;
 		for(int i= 0 ; i < prm.arParameter.Length ; i++) {
