@@ -504,14 +504,14 @@ Public Class frmCheck
     Private Function CalAge(ByVal ResNum As String) As Integer
         Dim iYear As Integer
         Dim iAge As Integer
-        Dim Century As String
+        Dim strBirthDate As String
         Dim Current As Date = Now
 
-        Century = Mid(ResNum, 1, 6)
-        If Century = "" Then
+        strBirthDate = Mid(ResNum, 1, 6)
+        If strBirthDate = "" Then
             iYear = 0
         Else
-            iYear = Strings.Left(Century, 2)
+            iYear = Strings.Left(strBirthDate, 2)
         End If
 
         ' Two-digit years 21 and above are taken as 1900s, 20 and below as 2000s. For example,

@@ -473,7 +473,7 @@ Public Class frmCheckPhn
     ''' ignoring month and day.
     ''' </summary>
     Private Function CalAge(ResNum As String) As Integer
-        Dim age, nresult As Integer
+        Dim birthYear, nresult As Integer
         Dim ymd As String
         Dim NowDate As Date
 
@@ -481,20 +481,20 @@ Public Class frmCheckPhn
 
         ymd = Mid(ResNum, 1, 6)
         If ymd = "" Then
-            age = 0
+            birthYear = 0
         Else
-            age = Strings.Left(ymd, 2)
+            birthYear = Strings.Left(ymd, 2)
         End If
 
-        If age > 20 Then
-            age = age + 1900
+        If birthYear > 20 Then
+            birthYear = birthYear + 1900
         Else
-            age = age + 2000
+            birthYear = birthYear + 2000
         End If
 
         ' This takes the first four characters of the current date's string form, so it relies on
         ' the culture's date format starting with the four-digit year.
-        nresult = Strings.Left(NowDate, 4) - age
+        nresult = Strings.Left(NowDate, 4) - birthYear
 
         CalAge = nresult
     End Function
