@@ -85,16 +85,16 @@ Public Class frmCheckPhn
 		Dim iLenChtNum As Integer
 		iLenChtNum = Len(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value))
 
-		Dim strChtNum As String
-		strChtNum = ""
+		Dim strBlank As String
+		strBlank = ""
 		' Chart numbers in PbsInf are matched right-aligned in 14 characters, so the trimmed value
 		' gets leading spaces. For example, "12345" (5 chars) gets 9 spaces. If the value is 14 or
 		' more characters, no padding is added.
 		For i = 1 To (14 - iLenChtNum)
-			strChtNum = strChtNum + " "
+			strBlank = strBlank + " "
 		Next
 
-		Dim sql As String = "select PbsChtNum, PbsPatNam, PbsResNum, PbsDtlAdr, PbsCelPhn from PbsInf where PbsChtNum = '" & strChtNum + Replace(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value), "'", "''") & "' order by PbsResNum DESC"
+		Dim sql As String = "select PbsChtNum, PbsPatNam, PbsResNum, PbsDtlAdr, PbsCelPhn from PbsInf where PbsChtNum = '" & strBlank + Replace(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value), "'", "''") & "' order by PbsResNum DESC"
 		Dim db As New CDB(GetConnectionString2())
 		Dim ds As DataTable
 		ds = db.GetDataTable(sql)

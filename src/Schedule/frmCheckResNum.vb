@@ -75,7 +75,7 @@ Public Class frmCheckResNum
     End Sub
 
     Private Sub dgvCheck_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvCheck.CellDoubleClick
-        Dim idx, SchNum As Integer
+        Dim iLenChtNum, iSch As Integer
         Dim VacNum As String = ""
 
         ' A double-click on the header picks nobody.
@@ -89,8 +89,8 @@ Public Class frmCheckResNum
         ' matches only values stored in that padded form. For example, "12345" (5 characters) gets
         ' 9 spaces in front. At 14 or more characters the loop runs zero times and no padding is
         ' added.
-        idx = Len(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value))
-        For i As Integer = 1 To (14 - idx)
+        iLenChtNum = Len(Trim(dgvCheck.Rows(e.RowIndex).Cells(0).Value))
+        For i As Integer = 1 To (14 - iLenChtNum)
             VacNum = VacNum & " "
         Next
         Dim strquery As String
@@ -140,7 +140,7 @@ Public Class frmCheckResNum
         txtResNum.Text = "" ' 주민번호 텍스트박스 초기화
 
         ' 환자 검사 있을 때
-        SchNum = 0
+        iSch = 0
         ' Finds bookings for this chart number with any exam dated today or later. Endoscopy
         ' counts when its YN is not 3, which the code treats as "not booked". Ultrasound and first
         ' exams count when any of their flags is set. Style 23 turns today into a yyyy-mm-dd
@@ -175,7 +175,7 @@ Public Class frmCheckResNum
                 ' PreInputPatInfo clears it.
                 frmMain.lblHidden.Text = xdtb2.Rows(0)("SchNum")
                 If xdtb2.Rows(0)("GastroYN") = 1 Or xdtb2.Rows(0)("GastroYN") = 2 Then '위내시경
-                    SchNum = 1
+                    iSch = 1
                     If xdtb2.Rows(0)("GastroYN") = 1 Then
                         frmMain.rdbGastGum.Checked = True
                     ElseIf xdtb2.Rows(0)("GastroYN") = 2 Then
