@@ -516,7 +516,7 @@ Public Class frmCheckResNum
     ''' <summary>
     ''' Two-digit birth years above 20 count as 1900s; 20 and below, or an empty number, count as
     ''' 2000s. Age is the current year minus the birth year, ignoring month and day. "85…" gives
-    ''' 1985 and "21…" gives 2021. Left(datevar, 4) is the year only if the current culture prints
+    ''' 1985 and "21…" gives 1921. Left(datevar, 4) is the year only if the current culture prints
     ''' the four-digit year first. A non-digit prefix throws here, which the caller's Try catches.
     ''' </summary>
     Private Function CalAge(ByVal ResNum As String) As Integer
