@@ -6,13 +6,13 @@ using System.Linq;
 
 namespace TdsServer
 {
-    enum K { Space, Word, Quoted, Str, Num, Param, Op }
+    enum TokenKind { Space, Word, Quoted, Str, Num, Param, Op }
 
     sealed class Tok
     {
-        public K Kind;
+        public TokenKind Kind;
         public string Text;
-        public Tok(K kind, string text) { Kind = kind; Text = text; }
+        public Tok(TokenKind kind, string text) { Kind = kind; Text = text; }
     }
 
     sealed class Rewriter
@@ -59,14 +59,14 @@ namespace TdsServer
         void NLiterals()
         {
             for (int i = T.Count - 2; i >= 0; i--)
-                if (T[i].Kind == K.Word && Eq(T[i].Text, "N") && T[i + 1].Kind == K.Str) T.RemoveAt(i);
+                if (T[i].Kind == TokenKind.Word && Eq(T[i].Text, "N") && T[i + 1].Kind == TokenKind.Str) T.RemoveAt(i);
         }
 
         /// <summary>CREATE TABLE: IDENTITY -> INTEGER PRIMARY KEY AUTOINCREMENT (the identity column is the
         /// primary key); (max) dropped; text and uniqueidentifier columns COLLATE NOCASE.</summary>
         void CreateTable()
         {
-            int open = T.FindIndex(t => t.Kind == K.Op && t.Text == "(");
+            int open = T.FindIndex(t => t.Kind == TokenKind.Op && t.Text == "(");
             if (Word(0) != "CREATE" || Word(1) != "TABLE" || open < 0) return;
             int close = Match(open);
             var defs = new List<Rewriter> { new Rewriter(new List<Tok>(), prms, kinds) };
@@ -81,7 +81,7 @@ namespace TdsServer
             for (int i = 0; i < defs.Count; i++)
             {
                 defs[i].ColumnDefinition();
-                if (i > 0) list.Add(new Tok(K.Op, ","));
+                if (i > 0) list.Add(new Tok(TokenKind.Op, ","));
                 list.AddRange(defs[i].T);
             }
             list.AddRange(T.Skip(close));
@@ -94,19 +94,19 @@ namespace TdsServer
             if (t < 0 || new[] { "CONSTRAINT", "PRIMARY", "UNIQUE", "CHECK", "FOREIGN" }.Contains(Word(0))) return;
             if (IsOp(Next(t), "(") && IsWord(Next(Next(t)), "max")) T.RemoveRange(Next(t), Match(Next(t)) - Next(t) + 1);  // nvarchar(max)
             int end = IsOp(Next(t), "(") ? Match(Next(t)) : t;
-            int id = T.FindIndex(x => x.Kind == K.Word && Eq(x.Text, "IDENTITY"));
+            int id = T.FindIndex(x => x.Kind == TokenKind.Word && Eq(x.Text, "IDENTITY"));
             if (id < 0)
             {
                 string kind = Column.KindOf(Unquote(T[t]));
-                if ((kind == "text" || kind == "guid") && !T.Any(x => Eq(x.Text, "COLLATE"))) T.Insert(end + 1, new Tok(K.Word, " COLLATE NOCASE"));
+                if ((kind == "text" || kind == "guid") && !T.Any(x => Eq(x.Text, "COLLATE"))) T.Insert(end + 1, new Tok(TokenKind.Word, " COLLATE NOCASE"));
                 return;
             }
             T.RemoveRange(id, (IsOp(Next(id), "(") ? Match(Next(id)) : id) - id + 1);
             for (int i = T.Count - 1; i > end; i--)
                 if (IsWord(i, "PRIMARY") && IsWord(Next(i), "KEY")) T.RemoveRange(i, Next(i) - i + 1);
-            T.Insert(end + 1, new Tok(K.Word, " PRIMARY KEY AUTOINCREMENT"));
+            T.Insert(end + 1, new Tok(TokenKind.Word, " PRIMARY KEY AUTOINCREMENT"));
             T.RemoveRange(t, end - t + 1);
-            T.Insert(t, new Tok(K.Word, "INTEGER"));
+            T.Insert(t, new Tok(TokenKind.Word, "INTEGER"));
         }
 
         /// <summary>The T-SQL functions in the Functions table.</summary>
@@ -115,7 +115,7 @@ namespace TdsServer
             for (int i = T.Count - 1; i >= 0; i--)
             {
                 Action<Rewriter, int> rewrite;
-                if (T[i].Kind == K.Word && IsOp(Next(i), "(") && Functions.TryGetValue(T[i].Text, out rewrite)) rewrite(this, i);
+                if (T[i].Kind == TokenKind.Word && IsOp(Next(i), "(") && Functions.TryGetValue(T[i].Text, out rewrite)) rewrite(this, i);
             }
         }
 
@@ -136,7 +136,7 @@ namespace TdsServer
                     if (IsOp(end, "(")) depth++;
                     if (IsOp(end, ")") && --depth < 0) break;
                 }
-                T.Insert(end, new Tok(K.Word, " LIMIT " + n + " "));
+                T.Insert(end, new Tok(TokenKind.Word, " LIMIT " + n + " "));
                 T.RemoveRange(top, b - top + 1);
             }
         }
@@ -154,10 +154,10 @@ namespace TdsServer
         {
             for (int i = 0; i < T.Count; i++)
             {
-                if (T[i].Kind != K.Str && T[i].Kind != K.Param) continue;
+                if (T[i].Kind != TokenKind.Str && T[i].Kind != TokenKind.Param) continue;
                 int p = Previous(i), n = Next(i), col = IsComparison(p) ? Previous(p) : IsComparison(n) ? LastPart(Next(n)) : -1;
                 if (!IsName(col)) continue;
-                string value = T[i].Kind == K.Str ? T[i].Text.Substring(1, T[i].Text.Length - 2).Replace("''", "'") : null;
+                string value = T[i].Kind == TokenKind.Str ? T[i].Text.Substring(1, T[i].Text.Length - 2).Replace("''", "'") : null;
                 DateTime d = default(DateTime);
                 if (Is(col, "bit") && (Eq(value, "true") || Eq(value, "false"))) T[i].Text = Eq(value, "true") ? "1" : "0";
                 else if (Is(col, "datetime") && (value == null || Values.ParseDate(value, out d)))
@@ -167,8 +167,8 @@ namespace TdsServer
                     if (InSetList(col)) continue;
                     int start = col;
                     while (IsOp(Previous(start), ".") && IsName(Previous(Previous(start)))) start = Previous(Previous(start));
-                    T.Insert(col + 1, new Tok(K.Op, ")"));
-                    T.Insert(start, new Tok(K.Word, "tds_norm('datetime', "));
+                    T.Insert(col + 1, new Tok(TokenKind.Op, ")"));
+                    T.Insert(start, new Tok(TokenKind.Word, "tds_norm('datetime', "));
                     if (col < i) i += 2;
                 }
             }
@@ -178,8 +178,8 @@ namespace TdsServer
         bool InSetList(int i)
         {
             if (Word(0) != "UPDATE") return false;
-            int set = T.FindIndex(t => t.Kind == K.Word && Eq(t.Text, "SET"));
-            int where = T.FindIndex(Math.Max(set, 0), t => t.Kind == K.Word && Eq(t.Text, "WHERE"));
+            int set = T.FindIndex(t => t.Kind == TokenKind.Word && Eq(t.Text, "SET"));
+            int where = T.FindIndex(Math.Max(set, 0), t => t.Kind == TokenKind.Word && Eq(t.Text, "WHERE"));
             return set >= 0 && i > set && (where < 0 || i < where);
         }
 
@@ -217,7 +217,7 @@ namespace TdsServer
         void ReplaceCall(int i, string sql)
         {
             T.RemoveRange(i, Match(Next(i)) - i + 1);
-            T.Insert(i, new Tok(K.Word, sql));
+            T.Insert(i, new Tok(TokenKind.Word, sql));
         }
 
         void QuoteFirstArgument(int i, string function)
@@ -231,15 +231,15 @@ namespace TdsServer
             }
             string arg = string.Concat(T.Skip(open + 1).Take(comma - open - 1).Select(x => x.Text)).Trim();
             T.RemoveRange(open + 1, comma - open - 1);
-            T.Insert(open + 1, new Tok(K.Str, "'" + arg.Replace("'", "''") + "'"));
+            T.Insert(open + 1, new Tok(TokenKind.Str, "'" + arg.Replace("'", "''") + "'"));
         }
 
         bool IsText(int i)
         {
             object v;
             if (i < 0) return false;
-            if (T[i].Kind == K.Str) return true;
-            if (T[i].Kind == K.Param) return prms != null && prms.TryGetValue(T[i].Text, out v) && v is string;
+            if (T[i].Kind == TokenKind.Str) return true;
+            if (T[i].Kind == TokenKind.Param) return prms != null && prms.TryGetValue(T[i].Text, out v) && v is string;
             return IsName(i) && !IsOp(Next(i), "(") && Is(i, "text");
         }
 
@@ -250,7 +250,7 @@ namespace TdsServer
             return kinds.TryGetValue(Unquote(T[i]), out set) && set.All(k => k == kind);
         }
 
-        bool IsComparison(int i) { return i >= 0 && T[i].Kind == K.Op && Comparisons.Contains(T[i].Text); }
+        bool IsComparison(int i) { return i >= 0 && T[i].Kind == TokenKind.Op && Comparisons.Contains(T[i].Text); }
 
         int LastPart(int i)
         {
@@ -270,23 +270,23 @@ namespace TdsServer
 
         int Next(int i)
         {
-            for (i++; i >= 0 && i < T.Count; i++) if (T[i].Kind != K.Space) return i;
+            for (i++; i >= 0 && i < T.Count; i++) if (T[i].Kind != TokenKind.Space) return i;
             return -1;
         }
 
         int Previous(int i)
         {
-            for (i--; i >= 0; i--) if (T[i].Kind != K.Space) return i;
+            for (i--; i >= 0; i--) if (T[i].Kind != TokenKind.Space) return i;
             return -1;
         }
 
-        bool IsOp(int i, string op) { return i >= 0 && i < T.Count && T[i].Kind == K.Op && T[i].Text == op; }
+        bool IsOp(int i, string op) { return i >= 0 && i < T.Count && T[i].Kind == TokenKind.Op && T[i].Text == op; }
 
-        bool IsWord(int i, string w) { return i >= 0 && T[i].Kind == K.Word && Eq(T[i].Text, w); }
+        bool IsWord(int i, string w) { return i >= 0 && T[i].Kind == TokenKind.Word && Eq(T[i].Text, w); }
 
-        bool IsName(int i) { return i >= 0 && i < T.Count && (T[i].Kind == K.Word || T[i].Kind == K.Quoted); }
+        bool IsName(int i) { return i >= 0 && i < T.Count && (T[i].Kind == TokenKind.Word || T[i].Kind == TokenKind.Quoted); }
 
-        static string Unquote(Tok t) { return t.Kind == K.Quoted ? t.Text.Substring(1, t.Text.Length - 2) : t.Text; }
+        static string Unquote(Tok t) { return t.Kind == TokenKind.Quoted ? t.Text.Substring(1, t.Text.Length - 2) : t.Text; }
 
         int Nth(int n)
         {
@@ -296,7 +296,7 @@ namespace TdsServer
         }
 
         /// <summary>The n-th word of the statement in upper case (null when it is not a word).</summary>
-        public string Word(int n) { int i = Nth(n); return i >= 0 && T[i].Kind == K.Word ? T[i].Text.ToUpperInvariant() : null; }
+        public string Word(int n) { int i = Nth(n); return i >= 0 && T[i].Kind == TokenKind.Word ? T[i].Text.ToUpperInvariant() : null; }
 
         /// <summary>The n-th token as a name, e.g. the table of CREATE TABLE.</summary>
         public string Name(int n) { int i = Nth(n); return IsName(i) ? Unquote(T[i]) : null; }
@@ -308,9 +308,9 @@ namespace TdsServer
         {
             var all = new List<List<Tok>> { new List<Tok>() };
             foreach (var t in Tokenize(sql))
-                if (t.Kind == K.Op && t.Text == ";") all.Add(new List<Tok>());
+                if (t.Kind == TokenKind.Op && t.Text == ";") all.Add(new List<Tok>());
                 else all[all.Count - 1].Add(t);
-            return all.Where(s => s.Any(t => t.Kind != K.Space)).ToList();
+            return all.Where(s => s.Any(t => t.Kind != TokenKind.Space)).ToList();
         }
 
         static List<Tok> Tokenize(string s)
@@ -320,16 +320,16 @@ namespace TdsServer
             {
                 char c = s[i];
                 j = i + 1;
-                K k = K.Op;
-                if (char.IsWhiteSpace(c)) { while (j < s.Length && char.IsWhiteSpace(s[j])) j++; k = K.Space; }
-                else if (c == '-' && j < s.Length && s[j] == '-') { while (j < s.Length && s[j] != '\n') j++; k = K.Space; }
-                else if (c == '/' && j < s.Length && s[j] == '*') { j = s.IndexOf("*/", j + 1, StringComparison.Ordinal); j = j < 0 ? s.Length : j + 2; k = K.Space; }
-                else if (c == '\'') { j = Close(s, i, '\''); k = K.Str; }
-                else if (c == '[') { j = Close(s, i, ']'); k = K.Quoted; }
-                else if (c == '"') { j = Close(s, i, '"'); k = K.Quoted; }
-                else if (c == '@') { while (j < s.Length && (IsIdent(s[j]) || s[j] == '@')) j++; k = K.Param; }
-                else if (char.IsDigit(c)) { while (j < s.Length && (char.IsLetterOrDigit(s[j]) || s[j] == '.')) j++; k = K.Num; }
-                else if (IsIdent(c)) { while (j < s.Length && IsIdent(s[j])) j++; k = K.Word; }
+                TokenKind k = TokenKind.Op;
+                if (char.IsWhiteSpace(c)) { while (j < s.Length && char.IsWhiteSpace(s[j])) j++; k = TokenKind.Space; }
+                else if (c == '-' && j < s.Length && s[j] == '-') { while (j < s.Length && s[j] != '\n') j++; k = TokenKind.Space; }
+                else if (c == '/' && j < s.Length && s[j] == '*') { j = s.IndexOf("*/", j + 1, StringComparison.Ordinal); j = j < 0 ? s.Length : j + 2; k = TokenKind.Space; }
+                else if (c == '\'') { j = Close(s, i, '\''); k = TokenKind.Str; }
+                else if (c == '[') { j = Close(s, i, ']'); k = TokenKind.Quoted; }
+                else if (c == '"') { j = Close(s, i, '"'); k = TokenKind.Quoted; }
+                else if (c == '@') { while (j < s.Length && (IsIdent(s[j]) || s[j] == '@')) j++; k = TokenKind.Param; }
+                else if (char.IsDigit(c)) { while (j < s.Length && (char.IsLetterOrDigit(s[j]) || s[j] == '.')) j++; k = TokenKind.Num; }
+                else if (IsIdent(c)) { while (j < s.Length && IsIdent(s[j])) j++; k = TokenKind.Word; }
                 else if (j < s.Length && ("<>!".IndexOf(c) >= 0 && "=>".IndexOf(s[j]) >= 0 || c == '|' && s[j] == '|')) j++;
                 list.Add(new Tok(k, s.Substring(i, j - i)));
             }
