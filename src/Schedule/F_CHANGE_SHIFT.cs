@@ -81,23 +81,23 @@ namespace SCHEDULE
 
         private int FormSetp
         {
-            get { return p; }
-            set { p = value; }
+            get { return _formSetp; }
+            set { _formSetp = value; }
         }
-        private int p;
+        private int _formSetp;
         public T_ADJU_WS Model
         {
-            get { return q; }
-            set { q = value; }
+            get { return _model; }
+            set { _model = value; }
         }
-        private T_ADJU_WS q;
+        private T_ADJU_WS _model;
 
         public string ProjectGuid
         {
-            get { return r; }
-            set { r = value; }
+            get { return _projectGuid; }
+            set { _projectGuid = value; }
         }
-        private string r;
+        private string _projectGuid;
         #endregion
 
         /// <summary>
