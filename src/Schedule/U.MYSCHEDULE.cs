@@ -75,8 +75,8 @@ namespace SCHEDULE
         {
             // Round-tripping through Guid normalises the format and throws if the employee id is
             // not a valid GUID. The exception is caught by the caller's handler.
-            string projectId = new Guid(Management.strEMP_GUID).ToString();
-            DataSet ds = SCHEDULE_LOGIC.GetWorkingShiftList(projectId);
+            string empGuid = new Guid(Management.strEMP_GUID).ToString();
+            DataSet ds = SCHEDULE_LOGIC.GetWorkingShiftList(empGuid);
 
             // The shift record id is stored in Description. The menu handlers and the tooltip read
             // it back to look up the T_WORKING_SHIFT row, so this mapping must not be changed.
