@@ -144,7 +144,6 @@ namespace SCHEDULE
                     {
                         if (HashtablePara["IsToDo"].ToString().Equals("true"))
                         {
-                            string aa = string.Empty;
                         }
                     }
                 }
@@ -154,7 +153,6 @@ namespace SCHEDULE
                     {
                         if (HashtablePara["IsDid"].ToString().Equals("true"))
                         {
-                            string aa = string.Empty;
                         }
                     }
                 }
