@@ -130,12 +130,11 @@ namespace SCHEDULE
             {
                 // The values come from the focused row checked above, the row the user sees as
                 // current, even when the selection differs or is empty.
-                int selectRow = iRow;
                 // This direct cast requires the SHIFT_GUID column to hold a Guid value, not a
                 // string.
-                Guid guid = (Guid)grdHeader.GetRowCellValue(selectRow, "SHIFT_GUID");
-                string strShiftName = grdHeader.GetRowCellValue(selectRow, "SHIFT_NAME").ToString();
-                string strRemark = grdHeader.GetRowCellValue(selectRow, "REMARK").ToString();
+                Guid guid = (Guid)grdHeader.GetRowCellValue(iRow, "SHIFT_GUID");
+                string strShiftName = grdHeader.GetRowCellValue(iRow, "SHIFT_NAME").ToString();
+                string strRemark = grdHeader.GetRowCellValue(iRow, "REMARK").ToString();
                 T_SHIFT model = SCHEDULE_LOGIC.GetShiftModel(guid.ToString());
                 int iResult = -1;
                 if (model != null)
