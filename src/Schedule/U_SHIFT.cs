@@ -455,7 +455,7 @@ namespace SCHEDULE
             // Only fields that are non-blank after trimming become keys, so an empty table means
             // no filter. Time fields pass the editor value as text.
             Hashtable ht = new Hashtable();
-            //åç§° SHIFT_NAME
+            //名称 SHIFT_NAME
             if (bbi_Condition_SHIFT_NAME.EditValue != null
                 && !string.IsNullOrEmpty(bbi_Condition_SHIFT_NAME.EditValue.ToString().Trim()))
             {
