@@ -72,7 +72,7 @@ namespace SCHEDULE
                 }
                 else
                 {
-                    int rcount = (int)grdHeader.RowCount;
+                    int rcount = grdHeader.RowCount;
                     // Clamps the old handle to the last row when the reloaded page is shorter.
                     // With zero rows rcount - 1 is -1.
                     if (focusedRowHandle > rcount - 1)
@@ -153,7 +153,7 @@ namespace SCHEDULE
                 }
                 else
                 {
-                    int rcount = (int)grdHeader.RowCount;
+                    int rcount = grdHeader.RowCount;
                     if (focusedRowHandle > rcount - 1)
                     {
                         grdHeader.ClearSelection();
