@@ -9,11 +9,11 @@ using HRLogic;
 namespace SCHEDULE
 {
     /// <summary>
-    /// 选取员工（多选），确定后调用方读取 emdGuidList
+    /// 选取员工（多选），确定后调用方读取 empGuidList
     /// </summary>
     public partial class F_CHOOSE_EMP : DevExpress.XtraEditors.XtraForm
     {
-        public List<string> emdGuidList = new List<string>();
+        public List<string> empGuidList = new List<string>();
 
         public F_CHOOSE_EMP()
         {
@@ -44,9 +44,9 @@ namespace SCHEDULE
                     foreach (int selRowHdl in selRowHandles)
                     {
                         string empGuid = grdHeader.GetRowCellValue(selRowHdl, "EMP_GUID").ToString();
-                        if (!emdGuidList.Contains(empGuid))
+                        if (!empGuidList.Contains(empGuid))
                         {
-                            emdGuidList.Add(empGuid);
+                            empGuidList.Add(empGuid);
                         }
                     }
                     this.DialogResult = DialogResult.OK;

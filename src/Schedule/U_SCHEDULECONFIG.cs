@@ -2615,10 +2615,10 @@ namespace SCHEDULE
                         F_CHOOSE_EMP fCsl = new F_CHOOSE_EMP();
                         if (fCsl.ShowDialog() == DialogResult.OK)
                         {
-                            // The chooser returns employee GUID strings in emdGuidList. Each one
+                            // The chooser returns employee GUID strings in empGuidList. Each one
                             // not already linked becomes a new active link created by the current
                             // user.
-                            List<string> shiftGuid = fCsl.emdGuidList;
+                            List<string> shiftGuid = fCsl.empGuidList;
                             foreach (string guid in shiftGuid)
                             {
                                 string _shiftGuid = guid;
