@@ -2581,7 +2581,7 @@ namespace SCHEDULE
 
         /// <summary>
         /// Adds employees to the focused project, the same way shifts are added. The list here
-        /// holds EMP_GUID values of employees already linked, despite its name.
+        /// holds the EMP_GUID values of employees already linked.
         /// </summary>
         private void btn_ChooseEmp_Click(object sender, EventArgs e)
         {
@@ -2593,7 +2593,7 @@ namespace SCHEDULE
                     if (this.gv_Project.SelectedRowsCount > 0)
                     {
                         string _projectGUID = this.gv_Project.GetRowCellValue(index, "PROJECT_GUID").ToString();
-                        List<string> _shiftGuidList = new List<string>();
+                        List<string> _empGuidList = new List<string>();
                         System.Data.DataSet ds = SCHEDULE_LOGIC.GetProjectEmlList(_projectGUID);
                         //赋值
                         if ((ds != null) && (ds.Tables != null) && (ds.Tables.Count > 0))
@@ -2603,10 +2603,10 @@ namespace SCHEDULE
                             {
                                 foreach (System.Data.DataRow dr in dt.Rows)
                                 {
-                                    string _shiftGuid = dr["EMP_GUID"].ToString();
-                                    if (!_shiftGuidList.Contains(_shiftGuid))
+                                    string _empGuid = dr["EMP_GUID"].ToString();
+                                    if (!_empGuidList.Contains(_empGuid))
                                     {
-                                        _shiftGuidList.Add(_shiftGuid);
+                                        _empGuidList.Add(_empGuid);
                                     }
                                 }
                             }
@@ -2618,17 +2618,17 @@ namespace SCHEDULE
                             // The chooser returns employee GUID strings in empGuidList. Each one
                             // not already linked becomes a new active link created by the current
                             // user.
-                            List<string> shiftGuid = fCsl.empGuidList;
-                            foreach (string guid in shiftGuid)
+                            List<string> empGuid = fCsl.empGuidList;
+                            foreach (string guid in empGuid)
                             {
-                                string _shiftGuid = guid;
-                                if (!_shiftGuidList.Contains(_shiftGuid))
+                                string _empGuid = guid;
+                                if (!_empGuidList.Contains(_empGuid))
                                 {
                                     //增加员工
                                     T_PROJECT_EMP model = new T_PROJECT_EMP();
 
                                     model.PROJECT_GUID = new Guid(_projectGUID);
-                                    model.EMP_GUID = new Guid(_shiftGuid);
+                                    model.EMP_GUID = new Guid(_empGuid);
                                     model.USE_YN = "Y";
                                     model.CREATE_PERN_GUID = new Guid(Management.strUSERGUID);
 
