@@ -56,7 +56,7 @@ namespace SCHEDULE
             this.lbl_ONLINE_SHOP_NAME = new DevExpress.XtraEditors.LabelControl();
             this.txt_ONLINE_SHOP_TEL = new DevExpress.XtraEditors.TextEdit();
             this.lbl_ONLINE_SHOP_TEL = new DevExpress.XtraEditors.LabelControl();
-            this.l = new DevExpress.XtraEditors.LabelControl();
+            this.lbl_STAR_DATE = new DevExpress.XtraEditors.LabelControl();
             this.labelControl12 = new DevExpress.XtraEditors.LabelControl();
             this.glue_ONLINE_SHOP_TYPE = new DevExpress.XtraEditors.GridLookUpEdit();
             this.gridLookUpEdit1View = new DevExpress.XtraGrid.Views.Grid.GridView();
@@ -65,7 +65,7 @@ namespace SCHEDULE
             this.txt_SELLER_ADDR = new DevExpress.XtraEditors.TextEdit();
             this.labelControl7 = new DevExpress.XtraEditors.LabelControl();
             this.lbl_SELLER_TEL = new DevExpress.XtraEditors.LabelControl();
-            this.lbl_STAR_DATE = new DevExpress.XtraEditors.LabelControl();
+            this.lbl_END_DATE = new DevExpress.XtraEditors.LabelControl();
             this.editShop = new DevExpress.XtraEditors.GridLookUpEdit();
             this.gridView1 = new DevExpress.XtraGrid.Views.Grid.GridView();
             this.gridColumn3 = new DevExpress.XtraGrid.Columns.GridColumn();
@@ -371,13 +371,13 @@ namespace SCHEDULE
             this.lbl_ONLINE_SHOP_TEL.TabIndex = 28;
             this.lbl_ONLINE_SHOP_TEL.Text = "店铺电话:";
             // 
-            // l
+            // lbl_STAR_DATE
             // 
-            this.l.Location = new System.Drawing.Point(42, 165);
-            this.l.Name = "l";
-            this.l.Size = new System.Drawing.Size(52, 14);
-            this.l.TabIndex = 31;
-            this.l.Text = "起始时间:";
+            this.lbl_STAR_DATE.Location = new System.Drawing.Point(42, 165);
+            this.lbl_STAR_DATE.Name = "lbl_STAR_DATE";
+            this.lbl_STAR_DATE.Size = new System.Drawing.Size(52, 14);
+            this.lbl_STAR_DATE.TabIndex = 31;
+            this.lbl_STAR_DATE.Text = "起始时间:";
             // 
             // labelControl12
             // 
@@ -466,13 +466,13 @@ namespace SCHEDULE
             this.lbl_SELLER_TEL.TabIndex = 36;
             this.lbl_SELLER_TEL.Text = "卖家电话:";
             // 
-            // lbl_STAR_DATE
+            // lbl_END_DATE
             // 
-            this.lbl_STAR_DATE.Location = new System.Drawing.Point(353, 141);
-            this.lbl_STAR_DATE.Name = "lbl_STAR_DATE";
-            this.lbl_STAR_DATE.Size = new System.Drawing.Size(52, 14);
-            this.lbl_STAR_DATE.TabIndex = 30;
-            this.lbl_STAR_DATE.Text = "终止时间:";
+            this.lbl_END_DATE.Location = new System.Drawing.Point(353, 141);
+            this.lbl_END_DATE.Name = "lbl_END_DATE";
+            this.lbl_END_DATE.Size = new System.Drawing.Size(52, 14);
+            this.lbl_END_DATE.TabIndex = 30;
+            this.lbl_END_DATE.Text = "终止时间:";
             // 
             // editShop
             // 
@@ -532,8 +532,8 @@ namespace SCHEDULE
             this.Controls.Add(this.de_END_DATE);
             this.Controls.Add(this.de_STAR_DATE);
             this.Controls.Add(this.labelControl12);
+            this.Controls.Add(this.lbl_END_DATE);
             this.Controls.Add(this.lbl_STAR_DATE);
-            this.Controls.Add(this.l);
             this.Controls.Add(this.txt_ONLINE_SHOP_TEL);
             this.Controls.Add(this.lbl_ONLINE_SHOP_TEL);
             this.Controls.Add(this.lbl_ONLINE_SHOP_TYPE);
@@ -636,7 +636,7 @@ namespace SCHEDULE
         private DevExpress.XtraEditors.LabelControl lbl_ONLINE_SHOP_NAME;
         private DevExpress.XtraEditors.TextEdit txt_ONLINE_SHOP_TEL;
         private DevExpress.XtraEditors.LabelControl lbl_ONLINE_SHOP_TEL;
-        private DevExpress.XtraEditors.LabelControl l;
+        private DevExpress.XtraEditors.LabelControl lbl_STAR_DATE;
         private DevExpress.XtraEditors.LabelControl labelControl12;
         private DevExpress.XtraEditors.GridLookUpEdit glue_ONLINE_SHOP_TYPE;
         private DevExpress.XtraGrid.Views.Grid.GridView gridLookUpEdit1View;
@@ -647,7 +647,7 @@ namespace SCHEDULE
         private DevExpress.XtraEditors.TextEdit txt_SELLER_ADDR;
         private DevExpress.XtraEditors.LabelControl labelControl7;
         private DevExpress.XtraEditors.LabelControl lbl_SELLER_TEL;
-        private DevExpress.XtraEditors.LabelControl lbl_STAR_DATE;
+        private DevExpress.XtraEditors.LabelControl lbl_END_DATE;
         private DevExpress.XtraEditors.GridLookUpEdit editShop;
         private DevExpress.XtraGrid.Views.Grid.GridView gridView1;
         private DevExpress.XtraGrid.Columns.GridColumn gridColumn3;
