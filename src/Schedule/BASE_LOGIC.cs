@@ -94,10 +94,10 @@ namespace BASE_LOGIC
                 + "VALUES(@LOG_GUID,@SOUR_CODE,@OPER_TYPE,@OPER_PERN_GUID,@OPER_CONTENT,GETDATE())";
             return DbHelperSQL.ExecuteSql(sql,
                 new SqlParameter("@LOG_GUID", model.LOG_GUID ?? Guid.NewGuid()),
-                new SqlParameter("@SOUR_CODE", (object)model.SOUR_CODE),
-                new SqlParameter("@OPER_TYPE", (object)model.OPER_TYPE),
-                new SqlParameter("@OPER_PERN_GUID", (object)model.OPER_PERN_GUID),
-                new SqlParameter("@OPER_CONTENT", (object)model.OPER_CONTENT));
+                new SqlParameter("@SOUR_CODE", model.SOUR_CODE),
+                new SqlParameter("@OPER_TYPE", model.OPER_TYPE),
+                new SqlParameter("@OPER_PERN_GUID", model.OPER_PERN_GUID),
+                new SqlParameter("@OPER_CONTENT", model.OPER_CONTENT));
         }
 
         /// <summary>
@@ -108,8 +108,8 @@ namespace BASE_LOGIC
             string sql = "SELECT LOG_GUID,SOUR_CODE,OPER_TYPE,OPER_PERN_GUID,OPER_CONTENT,OPER_TIME FROM T_ALL_OPER_LOG "
                 + "WHERE SOUR_CODE=@SOUR_CODE AND OPER_TYPE=@OPER_TYPE ORDER BY OPER_TIME DESC";
             return DbHelperSQL.Query(sql,
-                new SqlParameter("@SOUR_CODE", (object)sourCode),
-                new SqlParameter("@OPER_TYPE", (object)operType));
+                new SqlParameter("@SOUR_CODE", sourCode),
+                new SqlParameter("@OPER_TYPE", operType));
         }
     }
 }
