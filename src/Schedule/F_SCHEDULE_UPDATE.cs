@@ -77,9 +77,8 @@ namespace SCHEDULE
                    List<string> lstremp = new List<string>();
                    string emp = this.gvWs.GetRowCellValue(i, "vshopnames").ToString();
                    string[] arrEmp = emp.Replace("'", "").ToUpper().Split(new char[] { ',' }, StringSplitOptions.RemoveEmptyEntries);
-                   foreach (string ss in arrEmp)
+                   foreach (string emp_guid in arrEmp)
                    {
-                       string emp_guid = ss;
                        lstremp.Add(emp_guid);
                        lstr.Add(SCHEDULE_LOGIC.getInsWsEmpStr(ws_guid,new Guid(emp_guid),user_guid,"Y"));//班次上班员工的职位
                    }
@@ -113,8 +112,7 @@ namespace SCHEDULE
                             string[] str_vc = vc_str.Split(new char[] { '.' }, StringSplitOptions.RemoveEmptyEntries);
                             foreach(string ss in str_vc)
                             {
-                                string emp_guid = ss;
-                                string[] emp_chat = emp_guid.Split(new char[] { ',' }, StringSplitOptions.RemoveEmptyEntries);
+                                string[] emp_chat = ss.Split(new char[] { ',' }, StringSplitOptions.RemoveEmptyEntries);
                                 if (!lstremp.Contains(emp_chat[0].ToString()))
                                 {
                                     Management.proMess("挂号人员必须在上班人员之中！");
@@ -261,9 +259,8 @@ namespace SCHEDULE
                     F_SELPROEMB sp = new F_SELPROEMB();
                     sp.pro_guid = pro_guid;
                     string ccid = "";
-                    foreach (string kk in Management.lcname2)
+                    foreach (string cname in Management.lcname2)
                     {
-                        string cname = kk;
                         ccid += this.gvWs.GetFocusedRowCellValue("v" + cname).ToString()+".";
                     }
                     sp.colguid = ccid;
@@ -303,9 +300,8 @@ namespace SCHEDULE
                     F_SELCHATEMB sel = new F_SELCHATEMB();
                     sel.Text = "选择人员挂号";
                     string ccid = "";
-                    foreach (string kk in Management.lcname2)
+                    foreach (string cname in Management.lcname2)
                     {
-                        string cname = kk;
                         if (col == cname)
                             continue;
                         ccid += this.gvWs.GetFocusedRowCellValue("v" + cname).ToString()+".";
@@ -343,7 +339,6 @@ namespace SCHEDULE
                         string ids = "";
                         foreach (DataRow dr_e in sel.dtold.Rows)
                         {
-                            string emp_guid=dr_e["EMP_GUID"].ToString();
                             str += dr_e["EMP_NAME"].ToString() + "挂" + dr_e["CHAT_NO"].ToString() + ",";
                             ids += "'" + dr_e["EMP_GUID"].ToString() + "','" + dr_e["CHAT_NO_GUID"].ToString() + "'.";
                         }
