@@ -2531,14 +2531,13 @@ namespace SCHEDULE
                         List<string> shiftGuid = fCsl.shiftGuidList;
                         foreach (string guid in shiftGuid)
                         {
-                            string _shiftGuid = guid;
-                            if (!_shiftGuidList.Contains(_shiftGuid))
+                            if (!_shiftGuidList.Contains(guid))
                             {
                                 //增加班次
                                 T_PROJECT_SHIFT model = new T_PROJECT_SHIFT();
 
                                 model.PROJECT_GUID = new Guid(_projectGUID);
-                                model.SHIFT_GUID = new Guid(_shiftGuid);
+                                model.SHIFT_GUID = new Guid(guid);
                                 model.CREATE_PERN_GUID = new Guid(Management.strUSERGUID);
                                 model.USE_YN = "Y";
 
@@ -2621,14 +2620,13 @@ namespace SCHEDULE
                             List<string> empGuid = fCsl.empGuidList;
                             foreach (string guid in empGuid)
                             {
-                                string _empGuid = guid;
-                                if (!_empGuidList.Contains(_empGuid))
+                                if (!_empGuidList.Contains(guid))
                                 {
                                     //增加员工
                                     T_PROJECT_EMP model = new T_PROJECT_EMP();
 
                                     model.PROJECT_GUID = new Guid(_projectGUID);
-                                    model.EMP_GUID = new Guid(_empGuid);
+                                    model.EMP_GUID = new Guid(guid);
                                     model.USE_YN = "Y";
                                     model.CREATE_PERN_GUID = new Guid(Management.strUSERGUID);
 
