@@ -353,8 +353,8 @@ namespace SCHEDULE
             // TimeSpan text is "hh:mm:ss" with an optional fraction; Substring(3) drops the hours,
             // and longer text is cut to nine characters, e.g. "00:00:01.2345678" gives
             // "00:01.234".
-            string sb = System.DateTime.Now.Subtract(sdate).ToString();
-            oper.load_time(sb.Length > 11 ? sb.Substring(3, 9) : sb.Substring(3));
+            string wasteTime = System.DateTime.Now.Subtract(sdate).ToString();
+            oper.load_time(wasteTime.Length > 11 ? wasteTime.Substring(3, 9) : wasteTime.Substring(3));
         }
 
         /// <summary>
